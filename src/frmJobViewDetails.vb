@@ -31,7 +31,7 @@ Public Class frmJobViewDetails
   Private Sub btnSelect_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
     Try
       ' The last argument packs operator ID and current location ID, separated by ";".
-      insertTimeLog(JobServiceNumber, DateTime.Now, "Started", 1, "", intOperatorID & ";" & CheckCurrentLocationID())
+      clsJobUpdate.insertTimeLog(JobServiceNumber, DateTime.Now, "Started", 1, "", intOperatorID & ";" & CheckCurrentLocationID())
       '// Open the job confirmation screen
       Dim frmJCS As New frmJobProductsUsed
       ' If logging throws, the products screen never opens and this form stays open.
