@@ -183,9 +183,6 @@ Public Class frmCheckIn
     'Scanner
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
         Timer1.Interval = closeFormTimer
-        'Clear previous data
-        Dim strPreviousData As String = ""
-
         Try
             ' An empty read returns before StopScanner, so the scanner stays on until F14 is
             ' released.
@@ -193,7 +190,7 @@ Public Class frmCheckIn
                 Exit Sub
             End If
 
-            strPreviousData = Data.Trim
+            txtBarcode.Text = Data.Trim
             txtQuantity.Text = "1"
             txtQuantity.Focus()
             txtQuantity.SelectAll()

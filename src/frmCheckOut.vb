@@ -361,8 +361,6 @@ Public Class frmCheckOut
     ' =============================================
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
 
-        Dim strScan As String = ""
-
         ' Change the timer
         Timer1.Interval = closeFormTimer
 
@@ -371,9 +369,9 @@ Public Class frmCheckOut
             ' An empty read is ignored, leaving the inputs and the scanner as they were.
             If String.IsNullOrEmpty(Data) Then Exit Sub
 
-            strScan = Data.Trim()
+            txtBarcode.Text = Data.Trim()
 
-            ' A read defaults the quantity to 1 and selects it for overtyping.
+            ' A read fills the serial, defaults the quantity to 1 and selects it for overtyping.
             txtQuantity.Text = "1"
             txtQuantity.Focus()
             txtQuantity.SelectAll()

@@ -162,8 +162,9 @@ Public Class frmDownload
     Private Function ConnectGPRS() As Boolean
         Try
             Application.DoEvents()
-            System.Threading.Thread.Sleep(100)
-            Return True
+            ' The dial-up screen answers No when the user gives up connecting.
+            Dim frm As New frmGPRSConnect
+            Return frm.ShowDialog() <> Windows.Forms.DialogResult.No
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try

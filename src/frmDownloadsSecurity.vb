@@ -64,8 +64,9 @@ Public Class frmDownloadsSecurity
     Private Function ConnectGPRS() As Boolean
         Try
             Application.DoEvents()
-            Threading.Thread.Sleep(100)
-            Return True
+            ' The dial-up screen answers No when the user gives up connecting.
+            Dim frm As New frmGPRSConnectSecurity
+            Return frm.ShowDialog() <> Windows.Forms.DialogResult.No
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try

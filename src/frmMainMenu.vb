@@ -371,8 +371,8 @@ Public Class frmMainMenu
             Dim isInsertComplete As Boolean = False
 
             ' Each pass starts as complete and becomes incomplete only when the send throws.
-            ' ConnectGPRS as shown returns True, so a failed send repeats the pass until the
-            ' server accepts the sheet.
+            ' A failed send redials and repeats the pass until the server accepts the sheet, or
+            ' until the user gives up on the dial-up screen.
             While Not isInsertComplete
 
                 ' The form is disabled during the blocking web call and enabled again at the end
@@ -470,14 +470,14 @@ Public Class frmMainMenu
     End Sub
 
     ''' <summary>
-    ''' As shown, this only pumps messages and waits 100 ms. It returns True unless those throw.
+    ''' Opens the dial-up screen. It returns False when the user gives up connecting there.
     ''' </summary>
     Private Function ConnectGPRS() As Boolean
         Try
             Application.DoEvents()
-            System.Threading.Thread.Sleep(100)
-
-            Return True
+            ' The dial-up screen answers No when the user gives up connecting.
+            Dim frm As New frmGPRSConnect
+            Return frm.ShowDialog() <> Windows.Forms.DialogResult.No
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try

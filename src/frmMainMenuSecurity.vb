@@ -19,7 +19,7 @@ Public Class frmMainMenuSecurity
 
                 Select Case dr
 
-                    Case Windows.Forms.DialogResult.Cancel
+                    Case Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult.Abort
                         Me.Close()
 
                     Case Windows.Forms.DialogResult.OK
@@ -76,8 +76,8 @@ Public Class frmMainMenuSecurity
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim blnSuccess As Boolean = False
-            ' There is no attempt limit here. ConnectGPRS always returns True, so the loop ends
-            ' only when the last pass finishes with blnSuccess True.
+            ' There is no attempt limit here. The loop ends when the last pass finishes with
+            ' blnSuccess True, or when the user gives up on the dial-up screen.
             While blnSuccess = False
                 'If the device has not been synched then dont allow any more entries
                 DisableAllControls()
@@ -277,11 +277,11 @@ Public Class frmMainMenuSecurity
 
             'Logon screen
             Dim objFrmLogOnSecurity As frmLogonSecurity = New frmLogonSecurity
-            ' After log-off, the logon dialog is shown again for the next operator. Cancel closes
-            ' the menu.
+            ' After log-off, the logon dialog is shown again for the next operator. Cancel, or
+            ' Abort from Exit, closes the menu.
             Dim dr As DialogResult = objFrmLogOnSecurity.ShowDialog()
             Select Case dr
-                Case Windows.Forms.DialogResult.Cancel
+                Case Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult.Abort
                     Me.Close()
 
                 Case Windows.Forms.DialogResult.OK
@@ -297,10 +297,11 @@ Public Class frmMainMenuSecurity
 
     Private Function ConnectGPRS() As Boolean
         Try
-            ' DoEvents lets the screen repaint, and the 100 ms sleep spaces out the retry passes.
+            ' DoEvents lets the screen repaint before the dial-up screen opens; it answers No
+            ' when the user gives up connecting.
             Application.DoEvents()
-            Thread.Sleep(100)
-            Return True
+            Dim frm As New frmGPRSConnectSecurity
+            Return frm.ShowDialog() <> Windows.Forms.DialogResult.No
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try

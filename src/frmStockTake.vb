@@ -220,7 +220,7 @@ Public Class frmStockTake
 
             If String.IsNullOrEmpty(Data) Then Exit Sub
 
-            Dim strBarcode As String = Data
+            txtBarcode.Text = Data
 
             txtQuantity.Text = "1"
             txtQuantity.Focus()

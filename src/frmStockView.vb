@@ -161,13 +161,14 @@ Public Class frmStockView
         End Try
     End Function
     ''' <summary>
-    ''' Between attempts, this only processes pending messages and waits 100 ms.
+    ''' Between attempts, this opens the dial-up screen.
     ''' </summary>
     Private Function ConnectGPRS() As Boolean
         Try
             Application.DoEvents()
-            System.Threading.Thread.Sleep(100)
-            Return True
+            ' The dial-up screen answers No when the user gives up connecting.
+            Dim frm As New frmGPRSConnect
+            Return frm.ShowDialog() <> Windows.Forms.DialogResult.No
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try

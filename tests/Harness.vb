@@ -1,0 +1,149 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program as Main does (settings, proxy), with its database in a fresh folder and the
+''' web service stand-in on a free loopback port, and works its screens: clicks, keys, queued scans,
+''' and answers to the dialogs and message boxes they open.
+''' </summary>
+Public Module Harness
+    Private service As Process
+    Public Folder As String
+    Public ServiceDataFile As String
+    Private ReadOnly handlers As New List(Of Func(Of Form, Boolean))
+
+    ''' <summary>Once: settings, service, and the logon screen's first start with Download Data at the first location.</summary>
+    Public Sub StartProgram()
+        If service IsNot Nothing Then Return
+        GetConfigurationData()
+        Folder = Path.Combine(Path.GetTempPath(), "obviRix-tests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        UseDatabase(Path.Combine(Folder, "SMS.sdf"))
+        WriteCurrentLocationID(0)
+        SetNewJobNumber("0New1")
+        Environment.SetEnvironmentVariable("KSCANBAR_SCANS", Path.Combine(Folder, "scans.txt"))
+        StartService()
+        Dim logon As New frmLogon
+        logon.Show()
+        logon.Close()
+        Download(1)
+    End Sub
+
+    Public Sub UseDatabase(ByVal file As String)
+        strDatabaseFile = file
+        strDatabaseFileBkp = file & ".bkp"
+        strConnectionString = "Data Source=" & file
+    End Sub
+
+    Public Sub StartService()
+        ServiceDataFile = Path.Combine(Folder, "SmsData.xml")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmsData.xml"), ServiceDataFile, True)
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        service = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmsService.exe") & """ " & port & " """ & ServiceDataFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        service.StandardOutput.ReadLine()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopService()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopService()
+        strwebServiceUrl = "http://127.0.0.1:" & port & "/smsservice/Service1.asmx"
+        ws.Timeout = webServiceTimeout
+        ws.Url = strwebServiceUrl
+    End Sub
+
+    Public Sub StopService()
+        If Not service.HasExited Then service.Kill()
+        service.WaitForExit()
+    End Sub
+
+    ''' <summary>Download Data from the logon screen's download screen, then the location at that index of its list.</summary>
+    Public Sub Download(ByVal locationIndex As Integer)
+        Dim frm As New frmDownload
+        frm.Show()
+        frm.chkOperators.Checked = True
+        frm.chkLocations.Checked = True
+        frm.chkTypes.Checked = True
+        frm.chkCodes.Checked = True
+        frm.cbRegions.Checked = True
+        Click(frm.btnDownloadData)
+        frm.cbLocations.SelectedIndex = locationIndex
+        Click(frm.btnBackToMain)
+    End Sub
+
+    ''' <summary>The next form of type T that opens while Run works is handed to the action.</summary>
+    Public Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
+        handlers.Add(Function(f)
+                         If Not TypeOf f Is T Then Return False
+                         action(CType(f, T))
+                         Return True
+                     End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the work; meanwhile every message box is answered with the next of answers (else OK)
+    ''' and its text kept, and each form awaited by WhenShown is handed on. Returns the texts.
+    ''' </summary>
+    Public Function Run(ByVal work As Action, ByVal ParamArray answers As DialogResult()) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim queue As New Queue(Of DialogResult)(answers)
+        Dim seen As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso Not seen.Contains(x)).ToList()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           seen.Add(f)
+                                           texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                           f.DialogResult = If(queue.Count > 0, queue.Dequeue(), DialogResult.OK)
+                                       Else
+                                           Dim handler = handlers.FirstOrDefault(Function(h) h(f))
+                                           If handler IsNot Nothing Then
+                                               seen.Add(f)
+                                               handlers.Remove(handler)
+                                           End If
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            work()
+        Finally
+            timer.Dispose()
+            handlers.Clear()
+        End Try
+        Return texts
+    End Function
+
+    Public Function Click(ByVal button As Button, ByVal ParamArray answers As DialogResult()) As List(Of String)
+        Return Run(Sub() button.PerformClick(), answers)
+    End Function
+
+    ''' <summary>Presses and releases a key on the form, as the handheld's keys reach it.</summary>
+    Public Function Press(ByVal form As Form, ByVal key As Keys, ByVal ParamArray answers As DialogResult()) As List(Of String)
+        Return Run(Sub()
+                       Dim args As New KeyEventArgs(key)
+                       GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {args})
+                       GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {args})
+                   End Sub, answers)
+    End Function
+
+    ''' <summary>Queues a barcode for the scanner, then holds F14 on the form.</summary>
+    Public Sub Scan(ByVal form As Form, ByVal barcode As String)
+        File.WriteAllText(Environment.GetEnvironmentVariable("KSCANBAR_SCANS"), barcode & Environment.NewLine)
+        Press(form, Keys.F14)
+    End Sub
+
+    Public Function Query(ByVal sql As String) As DataTable
+        Return SQLCEReturnDataSet(sql, "Result").Tables(0)
+    End Function
+
+    ''' <summary>The rows of a table in the service's data file.</summary>
+    Public Function ServiceRows(ByVal table As String) As DataRowCollection
+        Dim ds As New DataSet
+        ds.ReadXml(ServiceDataFile, XmlReadMode.ReadSchema)
+        Return ds.Tables(table).Rows
+    End Function
+End Module
