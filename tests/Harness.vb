@@ -130,6 +130,11 @@ Public Module Harness
                    End Sub, answers)
     End Function
 
+    ''' <summary>Clicks a control that is no button, such as a grid row made current.</summary>
+    Public Function ClickOn(ByVal control As Control, ByVal ParamArray answers As DialogResult()) As List(Of String)
+        Return Run(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty}), answers)
+    End Function
+
     ''' <summary>Queues a barcode for the scanner, then holds F14 on the form.</summary>
     Public Sub Scan(ByVal form As Form, ByVal barcode As String)
         File.WriteAllText(Environment.GetEnvironmentVariable("KSCANBAR_SCANS"), barcode & Environment.NewLine)

@@ -151,10 +151,11 @@ Namespace System.Data.SqlServerCe
                     rows.Add(values)
                 End While
                 For i = 0 To reader.FieldCount - 1
+                    Dim index As Integer = i
                     If Not table.Columns.Contains(reader.GetName(i)) Then
                         Dim columnType As Type = reader.DeclaredType(i)
                         If columnType Is Nothing Then
-                            Dim sample = rows.Select(Function(r) r(i)).FirstOrDefault(Function(v) Not TypeOf v Is DBNull)
+                            Dim sample = rows.Select(Function(r) r(index)).FirstOrDefault(Function(v) Not TypeOf v Is DBNull)
                             columnType = If(sample Is Nothing, GetType(String), sample.GetType())
                         End If
                         table.Columns.Add(reader.GetName(i), columnType)
