@@ -14,12 +14,15 @@ Public Module Harness
     Private service As Process
     Public Folder As String
     Public ServiceDataFile As String
-    Private ReadOnly handlers As New List(Of Func(Of Form, Boolean))
+    Private ReadOnly handlers As New List(Of Timer)
+    Private depth As Integer
 
     ''' <summary>Once: settings, service, and the logon screen's first start with Download Data at the first location.</summary>
     Public Sub StartProgram()
         If service IsNot Nothing Then Return
         GetConfigurationData()
+        ' Screens left waiting close themselves after this idle time, as on the handheld.
+        closeFormTimer = 20000
         Folder = Path.Combine(Path.GetTempPath(), "obviRix-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         UseDatabase(Path.Combine(Folder, "SMS.sdf"))
@@ -76,11 +79,17 @@ Public Module Harness
 
     ''' <summary>The next form of type T that opens while Run works is handed to the action.</summary>
     Public Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
-        handlers.Add(Function(f)
-                         If Not TypeOf f Is T Then Return False
-                         action(CType(f, T))
-                         Return True
-                     End Function)
+        ' Each awaited form has a timer of its own, made here before any dialog opens, so that it
+        ' still ticks in the dialogs that the actions of the others open and wait on.
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim form = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   If form Is Nothing Then Return
+                                   timer.Stop()
+                                   action(form)
+                               End Sub
+        handlers.Add(timer)
+        timer.Start()
     End Sub
 
     ''' <summary>
@@ -93,26 +102,23 @@ Public Module Harness
         Dim seen As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso Not seen.Contains(x)).ToList()
-                                       If f.GetType().Name = "MessageBoxForm" Then
-                                           seen.Add(f)
-                                           texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                           f.DialogResult = If(queue.Count > 0, queue.Dequeue(), DialogResult.OK)
-                                       Else
-                                           Dim handler = handlers.FirstOrDefault(Function(h) h(f))
-                                           If handler IsNot Nothing Then
-                                               seen.Add(f)
-                                               handlers.Remove(handler)
-                                           End If
-                                       End If
+                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm" AndAlso seen.Add(f)).ToList()
+                                       texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                                       box.DialogResult = If(queue.Count > 0, queue.Dequeue(), DialogResult.OK)
                                    Next
                                End Sub
         timer.Start()
+        depth += 1
         Try
             work()
         Finally
             timer.Dispose()
-            handlers.Clear()
+            depth -= 1
+            ' The awaited forms are given up once the outermost work is done.
+            If depth = 0 Then
+                handlers.ForEach(Sub(h) h.Dispose())
+                handlers.Clear()
+            End If
         End Try
         Return texts
     End Function

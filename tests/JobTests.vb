@@ -1,0 +1,107 @@
+Public Class JobTests
+    Public Sub New()
+        StartProgram()
+        intOperatorID = 1
+    End Sub
+
+    ''' <summary>Picks the region at that row of the region screen and confirms.</summary>
+    Private Shared Sub PickRegion(ByVal row As Integer)
+        WhenShown(Of frmJobRegions)(Sub(f)
+                                        f.dgRegions.CurrentRowIndex = row
+                                        ClickOn(f.dgRegions)
+                                        f.btnDone.PerformClick()
+                                    End Sub)
+    End Sub
+
+    Private Shared Function ListedJobs(ByVal list As frmJobList) As String()
+        Return CType(list.dgJobList.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ServiceNumber"))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub JobMenuAsksForTheRegionAndShowsIt()
+        strRegion = ""
+        PickRegion(2)
+        Dim menu As New frmJobMenu
+        Run(Sub() menu.Show())
+        Assert.Equal("REGION : SOUTH", menu.lblRegion.Text)
+        Assert.Equal(2, intRegionID)
+        WhenShown(Of frmJobRegions)(Sub(f) f.btnDone.PerformClick())
+        Click(menu.btnChangeRegion)
+        Assert.Equal("SOUTH", strRegion)
+        menu.Close()
+    End Sub
+
+    <Fact>
+    Public Sub JobIsWorkedFromTheListToCompletedAndItsProductsReachTheService()
+        intRegionID = 1
+        strRegion = "NORTH"
+        Dim list As New frmJobList
+        list.Show()
+        Click(list.btnUpdateDevice)
+        Assert.Equal({"SR1001", "SR1002"}, ListedJobs(list))
+        list.dgJobList.CurrentRowIndex = 0
+        ClickOn(list.dgJobList)
+
+        WhenShown(Of frmJobViewDetails)(Sub(details)
+                                             Assert.Equal("Meter will not take coins", details.txtComments.Text)
+                                             details.btnSelect.PerformClick()
+                                         End Sub)
+        WhenShown(Of frmJobProductsUsed)(Sub(products)
+                                              For Each entry In {"PM-A", "CABLE-B"}
+                                                  products.txtBarcode.Text = entry
+                                                  products.txtQuantity.Text = "1"
+                                                  products.btnEnter.PerformClick()
+                                              Next
+                                              products.txtBarcode.Text = "CABLE-B"
+                                              products.txtQuantity.Text = "3"
+                                              products.btnEnter.PerformClick()
+                                              Dim rows = CType(products.dgProducts.DataSource, DataTable).Rows.Cast(Of DataRow).ToList()
+                                              products.dgProducts.CurrentRowIndex = rows.FindIndex(Function(r) CStr(r("Serial")) = "PM-A")
+                                              ClickOn(products.dgProducts)
+                                              products.btnDelete.PerformClick()
+                                              products.btnNext.PerformClick()
+                                          End Sub)
+        Dim statuses As String = ""
+        WhenShown(Of frmJobProcess)(Sub(process)
+                                        statuses = String.Join(",", process.cboStatus.Items.Cast(Of Object))
+                                        process.cboStatus.SelectedItem = "Completed"
+                                        process.btnDone.PerformClick()
+                                    End Sub)
+        Assert.Equal({"Confirm delete " & vbCrLf & "Serial : PM-A"}, Click(list.btnSelect, DialogResult.Yes))
+        Assert.Equal("On Hold,Pending,Completed", statuses)
+        Assert.Equal({"SR1002"}, ListedJobs(list))
+        Assert.Equal(3, Query("SELECT Quantity FROM ProductsUsed WHERE ServiceNumber='SR1001' AND Serial='CABLE-B'").Rows(0)(0))
+
+        Click(list.btnUpdateDevice)
+        list.Close()
+        Dim sent = ServiceRows("ProductsUsed").Cast(Of DataRow).Where(Function(r) CStr(r("ServiceNumber")) = "SR1001").ToList()
+        Assert.Equal("CABLE-B", sent.Single()("Serial"))
+        Assert.Equal(1, ServiceRows("Jobs").Cast(Of DataRow).Single(Function(r) CStr(r("JobServiceNumber")) = "SR1001")("JobComplete"))
+        Assert.Equal(0, Query("SELECT * FROM ProductsUsed").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub NewJobTakesTheScannedLocationAndComesBackNumberedByTheService()
+        intRegionID = 2
+        strRegion = "SOUTH"
+        Dim frm As New frmJobNew
+        frm.Show()
+        Scan(frm, "M2002")
+        Assert.Equal("M2002", frm.txtLocation.Text)
+        Click(frm.btnDone, DialogResult.Yes)
+        Assert.Equal(DialogResult.OK, frm.DialogResult)
+        Assert.Equal("0New2", GetNewJobNumber())
+        Assert.Equal(1, Query("SELECT * FROM Jobs WHERE ServiceNumber='0New1' AND OnHold=1").Rows.Count)
+
+        Dim list As New frmJobList
+        list.Show()
+        Click(list.btnUpdateDevice)
+        Dim listed = ListedJobs(list)
+        list.Close()
+        Assert.DoesNotContain("0New1", listed)
+        Dim created = ServiceRows("Jobs").Cast(Of DataRow).Single(Function(r) CStr(r("ComponentOldBarcode")) = "M2002")
+        Assert.Equal(2, created("JobRegionID"))
+        Assert.Contains(CStr(created("JobServiceNumber")), listed)
+        Assert.Equal("0New1", GetNewJobNumber())
+    End Sub
+End Class
