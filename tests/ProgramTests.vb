@@ -31,6 +31,7 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub LogonChecksTheOperatorAndWritesTheTimeSheet()
+        Dim before As Integer = Query("SELECT * FROM OperatorTimeSheet WHERE Action='User Logon'").Rows.Count
         Dim logon As New frmLogon
         logon.Show()
         logon.txtUsername.Text = "john"
@@ -40,6 +41,56 @@ Public Class ProgramTests
         Assert.Empty(Click(logon.btnEnter))
         Assert.Equal(DialogResult.OK, logon.DialogResult)
         Assert.Equal(1, intOperatorID)
-        Assert.Equal(1, Query("SELECT * FROM OperatorTimeSheet WHERE Action='User Logon'").Rows.Count)
+        Assert.Equal(before + 1, Query("SELECT * FROM OperatorTimeSheet WHERE Action='User Logon'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsPasswordGuardsDownloadAndExit()
+        Dim logon As New frmLogon
+        logon.Show()
+        Dim downloadShown As Boolean = False
+        WhenShown(Of frmPassword)(Sub(p)
+                                      p.txtPassword.Text = "wrong"
+                                      p.btnOK.PerformClick()
+                                      p.btnCancel.PerformClick()
+                                  End Sub)
+        WhenShown(Of frmDownload)(Sub(d) downloadShown = True)
+        Assert.Equal({"Incorrect Password"}, Click(logon.btnDownload))
+        Assert.False(downloadShown)
+        WhenShown(Of frmPassword)(Sub(p)
+                                      p.txtPassword.Text = strLogoutPassword
+                                      p.btnOK.PerformClick()
+                                  End Sub)
+        WhenShown(Of frmDownload)(Sub(d) d.Close())
+        Click(logon.btnDownload)
+        WhenShown(Of frmPassword)(Sub(p) p.btnCancel.PerformClick())
+        Click(logon.btnExit)
+        Assert.True(logon.Visible)
+        WhenShown(Of frmPassword)(Sub(p)
+                                      p.txtPassword.Text = strLogoutPassword
+                                      p.btnOK.PerformClick()
+                                  End Sub)
+        Click(logon.btnExit)
+        Assert.Equal(DialogResult.Abort, logon.DialogResult)
+        Assert.False(blnAuthenticated)
+    End Sub
+
+    <Fact>
+    Public Sub ExitFromTheLogonEndsEitherMenu()
+        For Each securityMenu In {False, True}
+            blnAuthenticated = False
+            If securityMenu Then
+                WhenShown(Of frmLogonSecurity)(Sub(l) l.btnExit.PerformClick())
+            Else
+                WhenShown(Of frmLogon)(Sub(l) l.btnExit.PerformClick())
+            End If
+            WhenShown(Of frmPassword)(Sub(p)
+                                          p.txtPassword.Text = strLogoutPassword
+                                          p.btnOK.PerformClick()
+                                      End Sub)
+            Dim menu As Form = If(securityMenu, CType(New frmMainMenuSecurity, Form), New frmMainMenu)
+            Run(Sub() menu.Show())
+            Assert.True(menu.IsDisposed OrElse Not menu.Visible)
+        Next
     End Sub
 End Class
