@@ -16,6 +16,7 @@ Public Module Harness
     Public ServiceDataFile As String
     Private ReadOnly handlers As New List(Of Timer)
     Private depth As Integer
+    Private ReadOnly shown As New HashSet(Of Form)
 
     ''' <summary>Once: settings, service, and the logon screen's first start with Download Data at the first location.</summary>
     Public Sub StartProgram()
@@ -102,6 +103,7 @@ Public Module Harness
         Dim seen As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
+                                   shown.UnionWith(Application.OpenForms.Cast(Of Form)())
                                    For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm" AndAlso seen.Add(f)).ToList()
                                        texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
                                        box.DialogResult = If(queue.Count > 0, queue.Dequeue(), DialogResult.OK)
@@ -118,6 +120,11 @@ Public Module Harness
             If depth = 0 Then
                 handlers.ForEach(Sub(h) h.Dispose())
                 handlers.Clear()
+                ' Closed dialogs are disposed here, as Mono's finalizer fails on a form whose owner went first.
+                For Each f In shown.Where(Function(x) Not x.Visible).ToList()
+                    f.Dispose()
+                    shown.Remove(f)
+                Next
             End If
         End Try
         Return texts
