@@ -84,7 +84,7 @@ Public Module Harness
         ' still ticks in the dialogs that the actions of the others open and wait on.
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim form = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   Dim form = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible)
                                    If form Is Nothing Then Return
                                    timer.Stop()
                                    action(form)

@@ -90,6 +90,7 @@ Public Class JobTests
         Assert.Equal("M2002", frm.txtLocation.Text)
         Click(frm.btnDone, DialogResult.Yes)
         Assert.Equal(DialogResult.OK, frm.DialogResult)
+        frm.Close()
         Assert.Equal("0New2", GetNewJobNumber())
         Assert.Equal(1, Query("SELECT * FROM Jobs WHERE ServiceNumber='0New1' AND OnHold=1").Rows.Count)
 
