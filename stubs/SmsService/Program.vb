@@ -57,6 +57,8 @@ Module Program
                             w.WriteStartElement("soap", "Fault", SoapNs)
                             w.WriteElementString("faultcode", "", "soap:Server")
                             w.WriteElementString("faultstring", "", ex.Message)
+                            ' A fault of the body's processing carries a detail element.
+                            w.WriteElementString("detail", "", "")
                             w.WriteEndElement()
                         End Sub)
             context.Response.StatusCode = 500
