@@ -38,7 +38,7 @@ Partial Class frmJobProductsUsed
         Me.dgProducts.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.dgProducts.Location = New System.Drawing.Point(3, 44)
         Me.dgProducts.Name = "dgProducts"
-        Me.dgProducts.Size = New System.Drawing.Size(232, 143)
+        Me.dgProducts.Size = New System.Drawing.Size(232, 100)
         Me.dgProducts.TabIndex = 0
         Me.dgProducts.TableStyles.Add(Me.DataGridTableStyle1)
         '
@@ -66,7 +66,7 @@ Partial Class frmJobProductsUsed
         'btnEnter
         '
         Me.btnEnter.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
-        Me.btnEnter.Location = New System.Drawing.Point(3, 257)
+        Me.btnEnter.Location = New System.Drawing.Point(3, 210)
         Me.btnEnter.Name = "btnEnter"
         Me.btnEnter.Size = New System.Drawing.Size(235, 29)
         Me.btnEnter.TabIndex = 1
@@ -75,7 +75,7 @@ Partial Class frmJobProductsUsed
         'btnDelete
         '
         Me.btnDelete.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
-        Me.btnDelete.Location = New System.Drawing.Point(3, 222)
+        Me.btnDelete.Location = New System.Drawing.Point(3, 178)
         Me.btnDelete.Name = "btnDelete"
         Me.btnDelete.Size = New System.Drawing.Size(110, 29)
         Me.btnDelete.TabIndex = 2
@@ -83,7 +83,7 @@ Partial Class frmJobProductsUsed
         '
         'txtBarcode
         '
-        Me.txtBarcode.Location = New System.Drawing.Point(3, 193)
+        Me.txtBarcode.Location = New System.Drawing.Point(3, 150)
         Me.txtBarcode.Name = "txtBarcode"
         Me.txtBarcode.Size = New System.Drawing.Size(179, 23)
         Me.txtBarcode.TabIndex = 3
@@ -91,7 +91,7 @@ Partial Class frmJobProductsUsed
         '
         'txtQuantity
         '
-        Me.txtQuantity.Location = New System.Drawing.Point(188, 193)
+        Me.txtQuantity.Location = New System.Drawing.Point(188, 150)
         Me.txtQuantity.Name = "txtQuantity"
         Me.txtQuantity.Size = New System.Drawing.Size(47, 23)
         Me.txtQuantity.TabIndex = 4
@@ -100,7 +100,7 @@ Partial Class frmJobProductsUsed
         'btnNext
         '
         Me.btnNext.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
-        Me.btnNext.Location = New System.Drawing.Point(131, 222)
+        Me.btnNext.Location = New System.Drawing.Point(131, 178)
         Me.btnNext.Name = "btnNext"
         Me.btnNext.Size = New System.Drawing.Size(107, 29)
         Me.btnNext.TabIndex = 5

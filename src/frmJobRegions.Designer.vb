@@ -30,7 +30,7 @@
         'btnDone
         '
         Me.btnDone.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
-        Me.btnDone.Location = New System.Drawing.Point(5, 249)
+        Me.btnDone.Location = New System.Drawing.Point(5, 185)
         Me.btnDone.Name = "btnDone"
         Me.btnDone.Size = New System.Drawing.Size(228, 40)
         Me.btnDone.TabIndex = 4
@@ -41,7 +41,7 @@
         Me.dgRegions.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.dgRegions.Location = New System.Drawing.Point(5, 26)
         Me.dgRegions.Name = "dgRegions"
-        Me.dgRegions.Size = New System.Drawing.Size(228, 180)
+        Me.dgRegions.Size = New System.Drawing.Size(228, 120)
         Me.dgRegions.TabIndex = 3
         Me.dgRegions.TableStyles.Add(Me.DataGridTableStyle1)
         '
@@ -78,7 +78,7 @@
         '
         'txtRegion
         '
-        Me.txtRegion.Location = New System.Drawing.Point(5, 212)
+        Me.txtRegion.Location = New System.Drawing.Point(5, 152)
         Me.txtRegion.Name = "txtRegion"
         Me.txtRegion.ReadOnly = True
         Me.txtRegion.Size = New System.Drawing.Size(228, 31)

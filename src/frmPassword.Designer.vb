@@ -55,7 +55,7 @@ Partial Class frmPassword
         'btnOK
         '
         Me.btnOK.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
-        Me.btnOK.Location = New System.Drawing.Point(5, 249)
+        Me.btnOK.Location = New System.Drawing.Point(5, 125)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(110, 40)
         Me.btnOK.TabIndex = 1
@@ -64,7 +64,7 @@ Partial Class frmPassword
         'btnCancel
         '
         Me.btnCancel.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
-        Me.btnCancel.Location = New System.Drawing.Point(123, 249)
+        Me.btnCancel.Location = New System.Drawing.Point(123, 125)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(110, 40)
         Me.btnCancel.TabIndex = 2
