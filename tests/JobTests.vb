@@ -105,4 +105,21 @@ Public Class JobTests
         Assert.Contains(CStr(created("JobServiceNumber")), listed)
         Assert.Equal("0New1", GetNewJobNumber())
     End Sub
+
+    <Fact>
+    Public Sub OnlyAJobMadeHereCanBeDeleted()
+        clsJobUpdate.insertJob("SR9001", Date.Now, 0, "HANSEN ID [H9] Machine Barcode [M9]", "JAM", "Coin jam", "", 1, 0, 0, 0, 1)
+        clsJobUpdate.insertJob("0New9", Date.Now, 0, "M9", "JAM", "Coin jam", "", 2, 0, 0, 0, 1, True)
+        Dim list As New frmJobList
+        list.Show()
+        For Each number In {"SR9001", "0New9"}
+            list.dgJobList.CurrentRowIndex = Array.IndexOf(ListedJobs(list), number)
+            ClickOn(list.dgJobList)
+            Click(list.btnDelete, DialogResult.Yes)
+        Next
+        Dim listed = ListedJobs(list)
+        list.Close()
+        Assert.Contains("SR9001", listed)
+        Assert.DoesNotContain("0New9", listed)
+    End Sub
 End Class

@@ -35,6 +35,10 @@ Public Class ProgramTests
         Dim logon As New frmLogon
         logon.Show()
         logon.txtUsername.Text = "john"
+        Assert.Empty(Click(logon.btnKeyboard))
+        Assert.True(logon.InputPanel1.Enabled)
+        Assert.Empty(Click(logon.btnKeyboard))
+        Assert.False(logon.InputPanel1.Enabled)
         logon.txtPassword.Text = "wrong"
         Assert.Equal({"Incorrect Username and Password"}, Click(logon.btnEnter))
         logon.txtPassword.Text = "1111"

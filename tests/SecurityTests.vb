@@ -123,4 +123,20 @@ Public Class SecurityTests
         Assert.True(menu.IsDisposed OrElse Not menu.Visible)
         Assert.Contains(ServiceRows("TimeSheet").Cast(Of DataRow), Function(r) CStr(r("Action")) = "User Logoff")
     End Sub
+
+    <Fact>
+    Public Sub UpdateWithTheServiceDownDialsUpUntilItGoesThrough()
+        Dim menu = LoggedOnMenu()
+        StopService()
+        Dim dialled As Boolean = False
+        WhenShown(Of frmGPRSConnectSecurity)(Sub(f)
+                                                 dialled = True
+                                                 StartService()
+                                             End Sub)
+        Click(menu.btnUpdate)
+        menu.Close()
+        Assert.True(dialled)
+        Assert.Empty(TimeSheet())
+        Assert.Contains(ServiceRows("SecurityTimeSheet").Cast(Of DataRow), Function(r) CStr(r("Action")) = "User Logon")
+    End Sub
 End Class
