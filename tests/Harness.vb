@@ -31,6 +31,8 @@ Public Module Harness
         SetNewJobNumber("0New1")
         Environment.SetEnvironmentVariable("KSCANBAR_SCANS", Path.Combine(Folder, "scans.txt"))
         StartService()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf Finish
+        AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf Finish
         Dim logon As New frmLogon
         logon.Show()
         logon.Close()
@@ -52,11 +54,14 @@ Public Module Harness
         probe.Stop()
         service = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmsService.exe") & """ " & port & " """ & ServiceDataFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         service.StandardOutput.ReadLine()
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopService()
-        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopService()
         strwebServiceUrl = "http://127.0.0.1:" & port & "/smsservice/Service1.asmx"
         ws.Timeout = webServiceTimeout
         ws.Url = strwebServiceUrl
+    End Sub
+
+    Private Sub Finish(ByVal sender As Object, ByVal e As EventArgs)
+        StopService()
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
     End Sub
 
     Public Sub StopService()
