@@ -27,6 +27,9 @@ Public Class frmGPRSConnect
         Call Hangup()
         Application.DoEvents()
         Thread.Sleep(1000)
+        ' Started before dialing, so a dial that never connects still times out.
+        Timer1.Interval = intGPRSConnect
+        Timer1.Enabled = True
         ' Selects by name; Dial uses whatever index ends up selected.
         lstEntries.SelectedItem = strConnection
         Call Dial()

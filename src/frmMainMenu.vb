@@ -410,6 +410,7 @@ Public Class frmMainMenu
 
             ' After logoff the same form stays open and asks for a new logon. On OK the location
             ' rules are applied again for the new operator.
+            blnAuthenticated = False
             Dim frmLogon As frmLogon = New frmLogon
             Dim dlgResult As DialogResult = frmLogon.ShowDialog
 

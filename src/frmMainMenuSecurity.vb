@@ -276,6 +276,7 @@ Public Class frmMainMenuSecurity
             Cursor.Current = Cursors.Default
 
             'Logon screen
+            blnAuthenticated = False
             Dim objFrmLogOnSecurity As frmLogonSecurity = New frmLogonSecurity
             ' After log-off, the logon dialog is shown again for the next operator. Cancel, or
             ' Abort from Exit, closes the menu.

@@ -85,12 +85,18 @@ Public Class MenuTests
     <Fact>
     Public Sub LogOutUploadsTheTimeSheetThenTheNextOperatorLogsOn()
         Dim menu = LoggedOnMenu()
-        LogOnWhenAsked("mary", "2222")
-        Click(menu.btnLogOut)
+        WhenShown(Of frmLogon)(Sub(logon)
+                                   logon.txtUsername.Text = "mary"
+                                   logon.txtPassword.Text = "9999"
+                                   logon.btnEnter.PerformClick()
+                                   logon.txtPassword.Text = "2222"
+                                   logon.btnEnter.PerformClick()
+                               End Sub)
+        Assert.Equal({"Incorrect Username and Password"}, Click(menu.btnLogOut))
         Assert.True(menu.Visible)
         menu.Close()
         Assert.Equal(2, intOperatorID)
-        Assert.Equal({"User Logon"}, TimeSheet())
+        Assert.Equal({2}, Query("SELECT OperatorID FROM OperatorTimeSheet WHERE Action='User Logon'").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray())
         Assert.Contains(ServiceRows("TimeSheet").Cast(Of DataRow), Function(r) CStr(r("Action")) = "User Logoff")
     End Sub
 
@@ -108,6 +114,28 @@ Public Class MenuTests
             Assert.Contains("User Logon", TimeSheet())
             menu.Close()
         Finally
+            StartService()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpdateWithNoNetworkGivesUpWhenTheDialUpTimesOut()
+        Dim menu = LoggedOnMenu()
+        StopService()
+        Dim kept As Integer = intGPRSConnect
+        intGPRSConnect = 200
+        Environment.SetEnvironmentVariable("RAS_NO_CARRIER", "1")
+        Try
+            Dim dialled As Boolean = False
+            WhenShown(Of frmGPRSConnect)(Sub(f) dialled = True)
+            Assert.Equal({"Connect Again ?", "Can not connect to network. Please try again later."}, Click(menu.btnUpdate, DialogResult.No))
+            Assert.True(dialled)
+            Assert.Empty(Ras.ActiveConnections)
+            Assert.Contains("User Logon", TimeSheet())
+            menu.Close()
+        Finally
+            Environment.SetEnvironmentVariable("RAS_NO_CARRIER", Nothing)
+            intGPRSConnect = kept
             StartService()
         End Try
     End Sub

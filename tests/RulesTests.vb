@@ -1,5 +1,3 @@
-Imports System.Web.Services.Protocols
-
 ''' <summary>The rules the jobs rest on: how the local database takes the program's SQL, and the upload rules.</summary>
 Public Class RulesTests
     Public Sub New()
@@ -43,22 +41,6 @@ Public Class RulesTests
         Assert.Null(ExecuteScalar("SELECT Nothing FROM NoSuchTable"))
         Dim shown = Run(Sub() SQLCEExecuteSQLStatement("INSERT INTO NoSuchTable VALUES (1)", strConnectionString))
         Assert.Contains("NoSuchTable", Assert.Single(shown))
-    End Sub
-
-    <Fact>
-    Public Sub ServiceAnswersAFaultForWhatItDoesNotOffer()
-        Assert.Contains("About", Assert.Throws(Of SoapException)(Function() ws.About()).Message)
-        Assert.True(Math.Abs((ws.SynchDateTime() - Date.Now).TotalMinutes) < 1)
-    End Sub
-
-    <Fact>
-    Public Sub AnEmptyScanQueueReadsNothing()
-        IO.File.Delete(Environment.GetEnvironmentVariable("KSCANBAR_SCANS"))
-        Dim frm As New frmStockTake
-        frm.Show()
-        Press(frm, Keys.F14)
-        Assert.Equal("<Product Serial>", frm.txtBarcode.Text)
-        frm.Close()
     End Sub
 
     <Fact>

@@ -114,12 +114,18 @@ Public Class SecurityTests
         Assert.Contains(ServiceRows("SecurityDatasend").Cast(Of DataRow), Function(r) CStr(r("dsLocationBarcode")) = "GATE-7")
         Assert.Contains(ServiceRows("SecurityTimeSheet").Cast(Of DataRow), Function(r) CStr(r("Action")) = "User TimeIn")
 
-        WhenShown(Of frmLogonSecurity)(Sub(logon) logon.btnExit.PerformClick())
+        WhenShown(Of frmLogonSecurity)(Sub(logon)
+                                           logon.txtName.Text = "Intruder"
+                                           logon.txtUsername.Text = "mary"
+                                           logon.txtPassword.Text = "9999"
+                                           logon.btnEnter.PerformClick()
+                                           logon.btnExit.PerformClick()
+                                       End Sub)
         WhenShown(Of frmPasswordSecurity)(Sub(p)
                                               p.txtPassword.Text = strLogoutPassword
                                               p.btnOK.PerformClick()
                                           End Sub)
-        Click(menu.btnLogOut)
+        Assert.Equal({"Incorrect Username and Password"}, Click(menu.btnLogOut))
         Assert.True(menu.IsDisposed OrElse Not menu.Visible)
         Assert.Contains(ServiceRows("TimeSheet").Cast(Of DataRow), Function(r) CStr(r("Action")) = "User Logoff")
     End Sub

@@ -1,7 +1,9 @@
 ' Stand-in for OpenNETCF.Net's RAS dial-up, the handheld's GPRS modem (a device this machine lacks).
 ' The phonebook holds the entries named in the environment variable RAS_PHONEBOOK (separated by
-' ";"), else one entry "GPRS". A dial always goes through: it reports each state through RasStatus,
-' ending in Connected with Success, and the connection is listed until it is hung up.
+' ";"), else one entry "GPRS". A dial goes through: it reports each state through RasStatus,
+' ending in Connected with Success, and the connection is listed until it is hung up. A modem with no
+' network: when the environment variable RAS_NO_CARRIER is set (any value), a dial reports its first
+' states, then Disconnected with the error Unknown, never Connected, and its connection is not listed.
 Imports System.Threading
 
 Namespace OpenNETCF.Net
@@ -60,15 +62,18 @@ Namespace OpenNETCF.Net
 
         ''' <summary>Dials; with async the states arrive later on the caller's message loop, else before Dial returns.</summary>
         Public Function Dial(ByVal async As Boolean, ByVal dialParams As RasDialParams) As RasConnection
-            Dim connection = Ras.Open(Name)
+            Dim noCarrier As Boolean = Environment.GetEnvironmentVariable("RAS_NO_CARRIER") IsNot Nothing
+            Dim connection = Ras.Open(Name, Not noCarrier)
             Dim states = {RasConnState.OpenPort, RasConnState.PortOpened, RasConnState.ConnectDevice, RasConnState.DeviceConnected,
                           RasConnState.Authenticate, RasConnState.Authenticated, RasConnState.Connected}
+            If noCarrier Then states = {RasConnState.OpenPort, RasConnState.PortOpened, RasConnState.ConnectDevice, RasConnState.Disconnected}
             Dim context As SynchronizationContext = SynchronizationContext.Current
             For Each state In states
+                Dim code As RasError = If(state = RasConnState.Disconnected, RasError.Unknown, RasError.Success)
                 If async AndAlso context IsNot Nothing Then
-                    context.Post(Sub(s) RaiseEvent RasStatus(connection.Handle, CType(s, RasConnState), RasError.Success), state)
+                    context.Post(Sub(s) RaiseEvent RasStatus(connection.Handle, CType(s, RasConnState), code), state)
                 Else
-                    RaiseEvent RasStatus(connection.Handle, state, RasError.Success)
+                    RaiseEvent RasStatus(connection.Handle, state, code)
                 End If
             Next
             Return connection
@@ -113,11 +118,11 @@ Namespace OpenNETCF.Net
             End SyncLock
         End Sub
 
-        Friend Shared Function Open(ByVal entryName As String) As RasConnection
+        Friend Shared Function Open(ByVal entryName As String, ByVal listed As Boolean) As RasConnection
             SyncLock connections
                 lastHandle += 1
                 Dim connection As New RasConnection(lastHandle, entryName)
-                connections.Add(connection)
+                If listed Then connections.Add(connection)
                 Return connection
             End SyncLock
         End Function
