@@ -15,9 +15,9 @@ Public Class clsJobUpdate
             ' New Jobs do over-write old data
             ClearTables()
             ' ClearTables has already removed all jobs, time logs and products, so an exception
-            ' here (for example a DBNull column that cannot convert) returns False with only the
-            ' rows inserted so far. insertJob catches its own errors, so a failed insert does not
-            ' stop the loop.
+            ' here returns False with only the rows inserted so far. A null problem description or
+            ' comment is taken as empty text. insertJob catches its own errors, so a failed insert
+            ' does not stop the loop.
             For Each dr As DataRow In ds.Tables(0).Rows
                 Dim strServiceNumber As String
                 Dim DateTimeStamp As Date
@@ -38,8 +38,8 @@ Public Class clsJobUpdate
                 ' "HANSEN ID [A1] Machine Barcode [B2]".
                 strLocationDescription = "HANSEN ID [" & dr("ComponentOldBarcode") & "] Machine Barcode [" & dr("ComponentNewBarcode") & "]"
                 strProblemCode = dr("Jobs_ProblemCode")
-                strProblemCodeDescription = dr("Jobs_ProblemCodeDescription")
-                strComments = dr("JobComments")
+                strProblemCodeDescription = dr("Jobs_ProblemCodeDescription").ToString
+                strComments = dr("JobComments").ToString
                 intPriority = dr("Jobs_PriorityID")
                 ' Downloaded jobs always start not on hold and active.
                 intOnHold = 0
@@ -68,6 +68,8 @@ Public Class clsJobUpdate
             Dim ds As DataSet
             ds = getDataFromMobileTables()
             If ds Is Nothing Then
+                ' The upload could not be built, so nothing is sent and nothing local is deleted.
+                Return False
             Else
                 Dim dstemp = ws.ReceiveJob(ds, intRegionID)
                 ' Inactive jobs, products and time logs are removed only after the service has
@@ -110,8 +112,8 @@ Public Class clsJobUpdate
                     intLocationID = drN("JobLocationID")
                     strLocationDescription = "HANSEN ID [" & drN("ComponentOldBarcode") & "] Machine Barcode [" & drN("ComponentNewBarcode") & "]"
                     strProblemCode = drN("Jobs_ProblemCode")
-                    strProblemCodeDescription = drN("Jobs_ProblemCodeDescription")
-                    strComments = drN("JobComments")
+                    strProblemCodeDescription = drN("Jobs_ProblemCodeDescription").ToString
+                    strComments = drN("JobComments").ToString
 
                     intPriorityID = drN("Jobs_PriorityID")
                     intOnHold = 0
@@ -129,14 +131,15 @@ Public Class clsJobUpdate
 
     ''' <summary>
     ''' Builds four tables for upload: NewJob, TimeLog, ProductsUsed and Jobs (status flags only).
-    ''' On error a message is shown and the DataSet is returned with only the tables filled so far.
+    ''' On error a message is shown and Nothing is returned, as it is when any of the four could not
+    ''' be read, so a partial upload is never sent.
     ''' </summary>
     Private Function getDataFromMobileTables() As DataSet
         Dim ds As New DataSet
         Try
             Dim strQuery As String = ""
             ' Substring throws if GetNewJobNumber returns fewer than four characters. The catch
-            ' below then returns a DataSet with no tables.
+            ' below then returns Nothing.
             Dim strServiceNumberKey As String = GetNewJobNumber.Substring(0, 4) ' Get first Four digits of Service Number 
             ' Prefix match. A key of "ABCD" selects "ABCD0001" and "ABCD9999", but not "XABCD1".
             strQuery = "SELECT ServiceNumber,DateTimeStamp,JobLocationDescription,ProblemCode,Comments,PriorityID FROM Jobs WHERE ServiceNumber LIKE '" & strServiceNumberKey & "%'"
@@ -147,8 +150,11 @@ Public Class clsJobUpdate
             ReturnDataSet(strQuery, "ProductsUsed", ds)
             strQuery = "SELECT ServiceNumber,OnHold,Pending,Complete FROM Jobs"
             ReturnDataSet(strQuery, "Jobs", ds)
+            ' ReturnDataSet only shows its errors, so a table that could not be read is missing.
+            If ds.Tables.Count < 4 Then Return Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return Nothing
         End Try
         Return ds
 
@@ -218,12 +224,11 @@ Public Class clsJobUpdate
         Dim strQuery As String
         Try
             If blnNewJob = False Then
-                ' The date text uses a 12-hour clock with the culture's AM/PM designator, so 14:05
-                ' is written as "hh" = 02 followed by PM. The designator is what keeps afternoon
-                ' times apart from morning ones.
-                strQuery = "Insert INTO Jobs (ServiceNumber,DateTimeStamp,JobLocationID,JobLocationDescription,ProblemCode,ProblemCodeDescription,Comments,PriorityID,OnHold,Pending,Complete,IsActive) VALUES (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd hh:mm:ss tt") & "', 102)," & intLocationID & ",'" & Replace(strLocationDescription, "'", "''") & "','" & Replace(strProblemCode, "'", "''") & "','" & Replace(strProblemCodeDescription, "'", "''") & "','" & Replace(strComments, "'", "''") & "'," & intPriority & "," & intOnHold & "," & intPending & "," & intComplete & "," & IsActive & ")"
+                ' The date text uses the 24-hour clock, so 14:05 is written as 14:05 whatever the
+                ' device culture's AM/PM designators are.
+                strQuery = "Insert INTO Jobs (ServiceNumber,DateTimeStamp,JobLocationID,JobLocationDescription,ProblemCode,ProblemCodeDescription,Comments,PriorityID,OnHold,Pending,Complete,IsActive) VALUES (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd HH:mm:ss") & "', 102)," & intLocationID & ",'" & Replace(strLocationDescription, "'", "''") & "','" & Replace(strProblemCode, "'", "''") & "','" & Replace(strProblemCodeDescription, "'", "''") & "','" & Replace(strComments, "'", "''") & "'," & intPriority & "," & intOnHold & "," & intPending & "," & intComplete & "," & IsActive & ")"
             Else
-                strQuery = "Insert INTO Jobs (ServiceNumber,DateTimeStamp,JobLocationID,JobLocationDescription,ProblemCode,ProblemCodeDescription,Comments,PriorityID,OnHold,Pending,Complete,IsActive) VALUES (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd hh:mm:ss tt") & "', 102)," & intLocationID & ",'" & Replace(strLocationDescription, "'", "''") & "','" & Replace(strProblemCode, "'", "''") & "','" & Replace(strProblemCodeDescription, "'", "''") & "','" & Replace(strComments, "'", "''") & "'," & intPriority & "," & 1 & "," & intPending & "," & intComplete & "," & IsActive & ")"
+                strQuery = "Insert INTO Jobs (ServiceNumber,DateTimeStamp,JobLocationID,JobLocationDescription,ProblemCode,ProblemCodeDescription,Comments,PriorityID,OnHold,Pending,Complete,IsActive) VALUES (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd HH:mm:ss") & "', 102)," & intLocationID & ",'" & Replace(strLocationDescription, "'", "''") & "','" & Replace(strProblemCode, "'", "''") & "','" & Replace(strProblemCodeDescription, "'", "''") & "','" & Replace(strComments, "'", "''") & "'," & intPriority & "," & 1 & "," & intPending & "," & intComplete & "," & IsActive & ")"
 
             End If
             SQLCEExecuteSQLStatement(strQuery, strConnectionString)
@@ -235,7 +240,7 @@ Public Class clsJobUpdate
     Public Shared Sub insertTimeLog(ByVal strServiceNumber As String, ByVal DateTimeStamp As Date, ByVal strStatus As String, ByVal intResolutionCodeID As Integer, ByVal strComments As String, ByVal strNotes As String)
         Dim strQuery As String
         Try
-            strQuery = "INSERT INTO Timelog (ServiceNumber,DateTimeStamp,Status,ResolutionCodeID,Comments,Notes) Values (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'" & Replace(strStatus, "'", "''") & "'," & intResolutionCodeID & ",'" & Replace(strComments, "'", "''") & "','" & Replace(strNotes, "'", "''") & "')"
+            strQuery = "INSERT INTO Timelog (ServiceNumber,DateTimeStamp,Status,ResolutionCodeID,Comments,Notes) Values (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd HH:mm:ss") & "', 102),'" & Replace(strStatus, "'", "''") & "'," & intResolutionCodeID & ",'" & Replace(strComments, "'", "''") & "','" & Replace(strNotes, "'", "''") & "')"
             SQLCEExecuteSQLStatement(strQuery, strConnectionString)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -245,7 +250,7 @@ Public Class clsJobUpdate
     Public Shared Sub insertProductsUsed(ByVal strServiceNumber As String, ByVal DateTimeStamp As Date, ByVal strSerial As String, ByVal intQty As Integer, ByVal strNotes As String)
         Dim strQuery As String
         Try
-            strQuery = "INSERT INTO ProductsUsed (ServiceNumber,DateTimeStamp,Serial,Quantity,Notes) Values (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'" & Replace(strSerial, "'", "''") & "'," & intQty & ",'" & Replace(strNotes, "'", "''") & "')"
+            strQuery = "INSERT INTO ProductsUsed (ServiceNumber,DateTimeStamp,Serial,Quantity,Notes) Values (" & "'" & Replace(strServiceNumber, "'", "''") & "'" & ",CONVERT(DATETIME, '" & Format(DateTimeStamp, "yyyy-MM-dd HH:mm:ss") & "', 102),'" & Replace(strSerial, "'", "''") & "'," & intQty & ",'" & Replace(strNotes, "'", "''") & "')"
             SQLCEExecuteSQLStatement(strQuery, strConnectionString)
         Catch ex As Exception
             MessageBox.Show(ex.Message)

@@ -22,14 +22,14 @@ Public Class clsM3Scanner
         ScanCtrl = New ScannerControl
         AddHandler ScanCtrl.ScannerDataEvent, AddressOf OnScanData
         ' RightDownKey is set to 3 while this object exists, and Dispose sets it back to 0.
-        ' When the key does not exist yet, it is created and no value is written.
+        ' When the key does not exist yet, it is created and the value written to it too.
         Dim m_Key As RegistryKey = Registry.LocalMachine.OpenSubKey("ControlPanel\\KeyPad\\SideKey", True)
 
         If m_Key Is Nothing Then
             m_Key = Registry.LocalMachine.CreateSubKey("ControlPanel\\KeyPad\\SideKey")
-        Else
-            m_Key.SetValue("RightDownKey", 3)
         End If
+        m_Key.SetValue("RightDownKey", 3)
+        m_Key.Close()
 
         ScanCtrl.ScanOpen()
 
@@ -103,6 +103,7 @@ Public Class clsM3Scanner
         Else
             m_Key.SetValue("RightDownKey", 0)
         End If
+        m_Key.Close()
     End Sub
 
     Public Sub Info()

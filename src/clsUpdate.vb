@@ -16,15 +16,14 @@ Public Class clsUpdate
             Else
                 Dim intId As Integer = ws.ReceiveDataset(ds) ' Returns the dsID of first File to be deleted
                 If intId = 0 Then ' No Error -Delete all Rows and Clear Table
-                    ' The entire table is cleared
-                    ClearTables()
-                    blnStatus = True
+                    ' The entire table is cleared; a failed delete is reported as a failed update
+                    blnStatus = ClearTables()
                 Else ' Delete rows dsID < intId
                     DeleteRows(intId)
                     blnStatus = False
                 End If
             End If
-            ds.Dispose()
+            If ds IsNot Nothing Then ds.Dispose()
             Return blnStatus ' All rows with dsID >= intID remain to be sent
         Catch ex As Exception
             ' An exception from the service leaves DataSend untouched and returns False, so every
@@ -34,7 +33,8 @@ Public Class clsUpdate
     End Function
 
     ''' <summary>
-    ''' If the query throws, the error is shown and an empty DataSet is returned.
+    ''' If the query throws, the error is shown and Nothing is returned, so nothing is sent and no
+    ''' row is deleted.
     ''' </summary>
     Private Function getDataFromTableMobile() As DataSet
         Dim strQuery As String = ""
@@ -42,10 +42,14 @@ Public Class clsUpdate
         Try
             strQuery = "Select * from DataSend"
             ds = SQLCEReturnDataSet(strQuery, "Update")
+            ' SQLCEReturnDataSet shows its own errors and then returns no "Update" table.
+            If Not ds.Tables.Contains("Update") Then Return Nothing
         Catch ex1 As SqlCeException
             MessageBox.Show(ex1.Message)
+            Return Nothing
         Catch ex2 As Exception
             MessageBox.Show(ex2.Message)
+            Return Nothing
         End Try
         Return ds
     End Function

@@ -31,8 +31,8 @@ Public Class frmCheckIn
         Try
             intLocation = CheckCurrentLocationID()
             lblLocation.Text = GetLocationName()
-            ' Each handler sets Interval again, which restarts the countdown, so the form closes
-            ' only after closeFormTimer with no activity.
+            ' Each handler restarts the countdown (ResetCloseFormTimer), so the form closes only
+            ' after closeFormTimer with no activity.
             Timer1.Interval = closeFormTimer
             Timer1.Enabled = True
 
@@ -85,7 +85,7 @@ Public Class frmCheckIn
 
     Private Sub dgScanBarcode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgScanBarcode.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             'Get cell selected 
             intIndex = dgScanBarcode.CurrentRowIndex
             If intIndex = -1 Then
@@ -109,7 +109,7 @@ Public Class frmCheckIn
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             If intIndex = -1 Then
                 Throw New Exception("Select A Row To Delete")
             End If
@@ -141,7 +141,7 @@ Public Class frmCheckIn
     Private Sub btnEnter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Try
             Dim intQuantity As Integer
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             If CheckValidForm() = True Then
                 ' This local shadows the strSerial field, so the field keeps the grid selection
                 ' that the delete confirmation shows.
@@ -182,7 +182,7 @@ Public Class frmCheckIn
 
     'Scanner
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
-        Timer1.Interval = closeFormTimer
+        ResetCloseFormTimer(Timer1)
         Try
             ' An empty read returns before StopScanner, so the scanner stays on until F14 is
             ' released.
@@ -254,8 +254,8 @@ Public Class frmCheckIn
             Throw New Exception(ex.Message)
         Finally
             ds.Dispose()
-            reader.Close()
-            cmd.Dispose()
+            If reader IsNot Nothing Then reader.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
             conn.Close()
         End Try
     End Sub

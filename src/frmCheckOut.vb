@@ -134,9 +134,9 @@ Public Class frmCheckOut
     ' =============================================
     Private Sub dgScanBarcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgScanBarcode.Click
         Try
-            ' Each user action reassigns the interval. This is the only idle handling on the form,
-            ' so any new input path should do the same.
-            Timer1.Interval = closeFormTimer
+            ' Each user action restarts the idle timer. This is the only idle handling on the
+            ' form, so any new input path should do the same.
+            ResetCloseFormTimer(Timer1)
 
             intIndex = dgScanBarcode.CurrentRowIndex
             If intIndex = -1 Then Exit Sub
@@ -162,7 +162,7 @@ Public Class frmCheckOut
     ' =============================================
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             If intIndex = -1 Then Throw New Exception("Select A Row To Delete")
 
@@ -206,7 +206,7 @@ Public Class frmCheckOut
     ' =============================================
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             If CheckValidForm() = True Then
 
@@ -252,7 +252,7 @@ Public Class frmCheckOut
     ' =============================================
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
-            ' Reached only when no activity has reassigned the interval in time.
+            ' Reached only when no activity has restarted the timer in time.
             Me.Close()
 
         Catch ex As Exception
@@ -338,8 +338,8 @@ Public Class frmCheckOut
             Throw New Exception(ex.Message)
         Finally
             ds.Dispose()
-            reader.Close()
-            cmd.Dispose()
+            If reader IsNot Nothing Then reader.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
             conn.Close()
         End Try
     End Sub
@@ -362,7 +362,7 @@ Public Class frmCheckOut
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
 
         ' Change the timer
-        Timer1.Interval = closeFormTimer
+        ResetCloseFormTimer(Timer1)
 
         Try
 

@@ -12,6 +12,7 @@ Public Class frmConnectionTest
     End Sub
     Private Sub btnDownloadData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadData.Click
         Dim RetryFlag As Boolean = False
+        Dim FailedFlag As Boolean = False
         Try
             Cursor.Current = Cursors.WaitCursor
             lblMsg.Text = "Restoring Database ..."
@@ -37,6 +38,8 @@ Public Class frmConnectionTest
                     RetryFlag = True
                 End If
             End While
+            ' RetryFlag is still False only when all three attempts failed.
+            If Not RetryFlag Then FailedFlag = True
             count = 1
             RetryFlag = False
             While (RetryFlag = False) And (count <= 3)
@@ -57,6 +60,7 @@ Public Class frmConnectionTest
                     RetryFlag = True
                 End If
             End While
+            If Not RetryFlag Then FailedFlag = True
             count = 1
             RetryFlag = False
             While (RetryFlag = False) And (count <= 3)
@@ -77,6 +81,7 @@ Public Class frmConnectionTest
                     RetryFlag = True
                 End If
             End While
+            If Not RetryFlag Then FailedFlag = True
             count = 1
             RetryFlag = False
             While (RetryFlag = False) And (count <= 3)
@@ -97,6 +102,7 @@ Public Class frmConnectionTest
                     RetryFlag = True
                 End If
             End While
+            If Not RetryFlag Then FailedFlag = True
             count = 1
             RetryFlag = False
             While (RetryFlag = False) And (count <= 3)
@@ -117,6 +123,7 @@ Public Class frmConnectionTest
                     RetryFlag = True
                 End If
             End While
+            If Not RetryFlag Then FailedFlag = True
             count = 1
             RetryFlag = False
             While (RetryFlag = False) And (count <= 3)
@@ -137,7 +144,12 @@ Public Class frmConnectionTest
                     RetryFlag = True
                 End If
             End While
-            UpdateProgressBar(100, "Download Completed.", Color.Green)
+            If Not RetryFlag Then FailedFlag = True
+            If FailedFlag Then
+                UpdateProgressBar(100, "Download Failed.", Color.Red)
+            Else
+                UpdateProgressBar(100, "Download Completed.", Color.Green)
+            End If
             FillLocation()
             Cursor.Current = Cursors.Default
         Catch ex As Exception
@@ -160,7 +172,7 @@ Public Class frmConnectionTest
         Dim DS As New DataSet
         Try
             DS = ws.DownloadOperators
-            SQLCEExecuteSQLStatement("DELETE FROM Operators", strConnectionString)
+            Dim Inserts As New List(Of String)
             Dim DR As DataRow
             Dim strSQL As String
             Dim OpPassword As String
@@ -169,10 +181,12 @@ Public Class frmConnectionTest
             For Each DR In DS.Tables("Operators").Rows
                 OperatorID = DR.Item("ComponentID")
                 OpUsername = Replace(DR.Item("OperatorUsername"), "'", "")
-                OpPassword = Replace(DR.Item("OperatorPassword"), "'", "")
+                ' Kept hashed, never as typed; see HashPassword.
+                OpPassword = HashPassword(Replace(DR.Item("OperatorPassword"), "'", ""))
                 strSQL = "INSERT INTO Operators(OperatorID,Username,Password) VALUES(" & OperatorID & ",'" & OpUsername & "','" & OpPassword & "')"
-                SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                Inserts.Add(strSQL)
             Next
+            SQLCEReplaceRows("DELETE FROM Operators", Inserts)
             Return True
         Catch ex As Exception
             Return False
@@ -184,7 +198,7 @@ Public Class frmConnectionTest
         Dim DS As New DataSet
         Try
             DS = ws.DownloadLocations
-            SQLCEExecuteSQLStatement("DELETE FROM Locations", strConnectionString)
+            Dim Inserts As New List(Of String)
             Dim DR As DataRow
             Dim strSQL As String
             Dim LocationID As Integer
@@ -195,8 +209,9 @@ Public Class frmConnectionTest
                 LocationType = DR.Item("ComponentTypeID")
                 LocationName = Replace(DR.Item("ComponentName"), "'", "")
                 strSQL = "INSERT INTO Locations(LocationID,LocationType,LocationName) VALUES(" & LocationID & "," & LocationType & ",'" & LocationName & "')"
-                SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                Inserts.Add(strSQL)
             Next
+            SQLCEReplaceRows("DELETE FROM Locations", Inserts)
             Return True
         Catch ex As Exception
             Return False
@@ -208,7 +223,7 @@ Public Class frmConnectionTest
         Dim DS As New DataSet
         Try
             DS = ws.DownloadProductTypes
-            SQLCEExecuteSQLStatement("DELETE FROM ProductTypes", strConnectionString)
+            Dim Inserts As New List(Of String)
             Dim DR As DataRow
             Dim strSQL As String
             Dim ProductTypeID As Integer
@@ -225,8 +240,9 @@ Public Class frmConnectionTest
                     IsTraceable = 0
                 End If
                 strSQL = "INSERT INTO ProductTypes(ProductTypeID,ProductTypeCode,ProductTypeIsTraceable) VALUES(" & ProductTypeID & ",'" & ProductTypeCode & "'," & IsTraceable & ")"
-                SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                Inserts.Add(strSQL)
             Next
+            SQLCEReplaceRows("DELETE FROM ProductTypes", Inserts)
             Return True
         Catch ex As Exception
             Return False
@@ -238,19 +254,20 @@ Public Class frmConnectionTest
         Dim DS As New DataSet
         Try
             DS = ws.DownloadRegions
-            SQLCEExecuteSQLStatement("DELETE FROM Regions", strConnectionString)
+            Dim Inserts As New List(Of String)
             Dim DR As DataRow
             Dim strSQL As String
             Dim RegionID As Integer
             Dim RegionName As String
             strSQL = "INSERT INTO Regions (RegionID,RegionName) VALUES(0,'Pending')"
-            SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+            Inserts.Add(strSQL)
             For Each DR In DS.Tables("Regions").Rows
                 RegionID = DR.Item("RegionID")
                 RegionName = Replace(DR.Item("RegionName"), "'", "")
                 strSQL = "INSERT INTO Regions (RegionID,RegionName) VALUES(" & RegionID & ",'" & RegionName & "')"
-                SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                Inserts.Add(strSQL)
             Next
+            SQLCEReplaceRows("DELETE FROM Regions", Inserts)
             Return True
         Catch ex As Exception
             Return False
@@ -262,7 +279,7 @@ Public Class frmConnectionTest
         Dim DS As New DataSet
         Try
             DS = ws.DownloadResolutionCodes
-            SQLCEExecuteSQLStatement("DELETE FROM ResolutionCodes", strConnectionString)
+            Dim Inserts As New List(Of String)
             Dim DR As DataRow
             Dim strSQL As String
             Dim ResolutionCodeID As Integer
@@ -273,8 +290,9 @@ Public Class frmConnectionTest
                 ResolutionCode = Replace(DR.Item("Jobs_ResolutionCodesCode"), "'", "")
                 ResolutionCodeDescription = Replace(DR.Item("Jobs_ResolutionCodesDescription"), "'", "")
                 strSQL = "INSERT INTO ResolutionCodes(ResolutionCodeID,ResolutionCode,ResolutionCodeDescription) VALUES(" & ResolutionCodeID & ",'" & ResolutionCode & "','" & ResolutionCodeDescription & "')"
-                SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                Inserts.Add(strSQL)
             Next
+            SQLCEReplaceRows("DELETE FROM ResolutionCodes", Inserts)
             Return True
         Catch ex As Exception
             Return False
@@ -286,7 +304,7 @@ Public Class frmConnectionTest
         Dim DS As New DataSet
         Try
             DS = ws.DownloadProblemCodes
-            SQLCEExecuteSQLStatement("DELETE FROM ProblemCodes", strConnectionString)
+            Dim Inserts As New List(Of String)
             Dim DR As DataRow
             Dim strSQL As String
             Dim ProblemCodeID As Integer
@@ -297,8 +315,9 @@ Public Class frmConnectionTest
                 ProblemCode = Replace(DR.Item("Jobs_ProblemCode"), "'", "")
                 ProblemCodeDescription = Replace(DR.Item("Jobs_ProblemCodeDescription"), "'", "")
                 strSQL = "INSERT INTO ProblemCodes(ProblemCodeID,ProblemCode,ProblemCodeDescription) VALUES(" & ProblemCodeID & ",'" & ProblemCode & "','" & ProblemCodeDescription & "')"
-                SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                Inserts.Add(strSQL)
             Next
+            SQLCEReplaceRows("DELETE FROM ProblemCodes", Inserts)
             Return True
         Catch ex As Exception
             Return False

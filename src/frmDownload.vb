@@ -23,6 +23,7 @@ Public Class frmDownload
     End Sub
     Private Sub btnDownloadData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadData.Click
         Dim bolExit As Boolean = False
+        Dim bolFailed As Boolean = False
         Dim i As Integer
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -49,6 +50,8 @@ Public Class frmDownload
                     bolExit = True
                 End If
             Loop
+            ' bolExit is still False only when all three attempts failed.
+            If Not bolExit Then bolFailed = True
 
             i = 1
             bolExit = False
@@ -69,6 +72,7 @@ Public Class frmDownload
                     bolExit = True
                 End If
             Loop
+            If Not bolExit Then bolFailed = True
 
             i = 1
             bolExit = False
@@ -89,6 +93,7 @@ Public Class frmDownload
                     bolExit = True
                 End If
             Loop
+            If Not bolExit Then bolFailed = True
 
             i = 1
             bolExit = False
@@ -109,6 +114,7 @@ Public Class frmDownload
                     bolExit = True
                 End If
             Loop
+            If Not bolExit Then bolFailed = True
 
             i = 1
             bolExit = False
@@ -129,6 +135,7 @@ Public Class frmDownload
                     bolExit = True
                 End If
             Loop
+            If Not bolExit Then bolFailed = True
             i = 1
             bolExit = False
             Do Until bolExit = True Or i > 3
@@ -148,8 +155,13 @@ Public Class frmDownload
                     bolExit = True
                 End If
             Loop
+            If Not bolExit Then bolFailed = True
 
-            Call UpdateProgressBar(100, "Download Completed.", Color.Green)
+            If bolFailed Then
+                Call UpdateProgressBar(100, "Download Failed.", Color.Red)
+            Else
+                Call UpdateProgressBar(100, "Download Completed.", Color.Green)
+            End If
             FillLocation()
             Cursor.Current = Cursors.Default
         Catch ex As Exception
@@ -179,16 +191,18 @@ Public Class frmDownload
         Try
             myDataSet = ws.DownloadOperators()
 
-            Call SQLCEExecuteSQLStatement("DELETE FROM Operators", strConnectionString)
+            Dim strInserts As New List(Of String)
             For Each r In myDataSet.Tables("Operators").Rows
                 intOperatorID = r("ComponentID")
                 strUsername = Replace(r("OperatorUsername"), "'", "")
-                strPassword = Replace(r("OperatorPassword"), "'", "")
+                ' Kept hashed, never as typed; see HashPassword.
+                strPassword = HashPassword(Replace(r("OperatorPassword"), "'", ""))
                 strCommand = "INSERT INTO Operators" & _
                   "(OperatorID,Username,Password) VALUES(" & _
                   intOperatorID & ",'" & strUsername & "','" & strPassword & "')"
-                Call SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+                strInserts.Add(strCommand)
             Next
+            Call SQLCEReplaceRows("DELETE FROM Operators", strInserts)
             Return True
         Catch ex As Exception
             Return False
@@ -206,7 +220,7 @@ Public Class frmDownload
         Try
             myDataSet = ws.DownloadLocations()
 
-            Call SQLCEExecuteSQLStatement("DELETE FROM Locations", strConnectionString)
+            Dim strInserts As New List(Of String)
             For Each r In myDataSet.Tables("Locations").Rows
                 intLocationID = r("ComponentID")
                 intLocationTypeID = r("ComponentTypeID")
@@ -215,8 +229,9 @@ Public Class frmDownload
                 strCommand = "INSERT INTO Locations" & _
                   "(LocationID,LocationType,LocationName) VALUES(" & _
                   intLocationID & "," & intLocationTypeID & ",'" & strLocationName & "')"
-                Call SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+                strInserts.Add(strCommand)
             Next
+            Call SQLCEReplaceRows("DELETE FROM Locations", strInserts)
             Return True
         Catch ex As Exception
             Return False
@@ -234,7 +249,7 @@ Public Class frmDownload
         Dim r As DataRow
         Try
             myDataSet = ws.DownloadProductTypes()
-            Call SQLCEExecuteSQLStatement("DELETE FROM ProductTypes", strConnectionString)
+            Dim strInserts As New List(Of String)
             For Each r In myDataSet.Tables("ProductTypes").Rows
                 intProductTypeID = r("ProductTypeID")
                 strProductTypeCode = Replace(r("ProductTypeCode"), "'", "")
@@ -247,8 +262,9 @@ Public Class frmDownload
                 strCommand = "INSERT INTO ProductTypes" & _
                   "(ProductTypeID,ProductTypeCode,ProductTypeIsTraceable) VALUES(" & _
                   intProductTypeID & ",'" & strProductTypeCode & "'," & intProductTypeIsTraceable & ")"
-                Call SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+                strInserts.Add(strCommand)
             Next
+            Call SQLCEReplaceRows("DELETE FROM ProductTypes", strInserts)
             Return True
         Catch ex As Exception
             Return False
@@ -264,11 +280,11 @@ Public Class frmDownload
         Dim r As DataRow
         Try
             myDataSet = ws.DownloadRegions()
-            Call SQLCEExecuteSQLStatement("DELETE FROM Regions", strConnectionString)
+            Dim strInserts As New List(Of String)
             strCommand = "INSERT INTO Regions " & _
                "(RegionID,RegionName) " & _
                "VALUES(0,'Pending')"
-            SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+            strInserts.Add(strCommand)
             For Each r In myDataSet.Tables("Regions").Rows
                 intRegionID = r("RegionID")
                 strRegionName = Replace(r("RegionName"), "'", "")
@@ -276,8 +292,9 @@ Public Class frmDownload
                 strCommand = "INSERT INTO Regions " & _
                   "(RegionID,RegionName) VALUES(" & _
                   intRegionID & ",'" & strRegionName & "')"
-                Call SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+                strInserts.Add(strCommand)
             Next
+            Call SQLCEReplaceRows("DELETE FROM Regions", strInserts)
             Return True
         Catch ex As Exception
             Return False
@@ -296,7 +313,7 @@ Public Class frmDownload
         Try
             myDataSet = ws.DownloadResolutionCodes()
 
-            Call SQLCEExecuteSQLStatement("DELETE FROM ResolutionCodes", strConnectionString)
+            Dim strInserts As New List(Of String)
             For Each r In myDataSet.Tables("ResolutionCodes").Rows
                 intJobsResolutionCodeID = r("Jobs_ResolutionCodesID")
                 strJobsResolutionCode = Replace(r("Jobs_ResolutionCodesCode"), "'", "")
@@ -304,8 +321,9 @@ Public Class frmDownload
                 strCommand = "INSERT INTO ResolutionCodes" & _
                   "(ResolutionCodeID,ResolutionCode,ResolutionCodeDescription) VALUES(" & _
                   intJobsResolutionCodeID & ",'" & strJobsResolutionCode & "','" & strJobsResolutionCodeDesc & "')"
-                Call SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+                strInserts.Add(strCommand)
             Next
+            Call SQLCEReplaceRows("DELETE FROM ResolutionCodes", strInserts)
             Return True
         Catch ex As Exception
             Return False
@@ -322,7 +340,7 @@ Public Class frmDownload
         Dim r As DataRow
         Try
             myDataSet = ws.DownloadProblemCodes()
-            Call SQLCEExecuteSQLStatement("DELETE FROM ProblemCodes", strConnectionString)
+            Dim strInserts As New List(Of String)
 
             For Each r In myDataSet.Tables("ProblemCodes").Rows
                 intJobsProblemCodeID = r("Jobs_ProblemCodeID")
@@ -331,8 +349,9 @@ Public Class frmDownload
                 strCommand = "INSERT INTO ProblemCodes" & _
                   "(ProblemCodeID,ProblemCode,ProblemCodeDescription) VALUES(" & _
                   intJobsProblemCodeID & ",'" & strJobsProblemCode & "','" & strJobsProblemCodeDesc & "')"
-                Call SQLCEExecuteSQLStatement(strCommand, strConnectionString)
+                strInserts.Add(strCommand)
             Next
+            Call SQLCEReplaceRows("DELETE FROM ProblemCodes", strInserts)
             Return True
         Catch ex As Exception
             Return False

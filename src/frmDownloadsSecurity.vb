@@ -11,6 +11,7 @@ Public Class frmDownloadsSecurity
     Private Sub btnDownloadData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadData.Click
         Dim iCount As Integer
         Dim bolOK As Boolean = False
+        Dim bolFailed As Boolean = False
         Try
             Cursor.Current = Cursors.WaitCursor
             lblMsg.Text = "Restoring Database ..."
@@ -33,6 +34,8 @@ Public Class frmDownloadsSecurity
                     bolOK = True
                 End If
             End While
+            ' bolOK is still False only when all three attempts failed.
+            If Not bolOK Then bolFailed = True
             iCount = 1
             bolOK = False
             While (bolOK = False And iCount <= 3)
@@ -51,7 +54,12 @@ Public Class frmDownloadsSecurity
                     bolOK = True
                 End If
             End While
-            UpdateProgressBar(100, "Download Completed.", Color.Green)
+            If Not bolOK Then bolFailed = True
+            If bolFailed Then
+                UpdateProgressBar(100, "Download Failed.", Color.Red)
+            Else
+                UpdateProgressBar(100, "Download Completed.", Color.Green)
+            End If
 
             Cursor.Current = Cursors.Default
         Catch ex As Exception
@@ -76,19 +84,20 @@ Public Class frmDownloadsSecurity
         Dim ds As New DataSet
         Try
             ds = ws.DownloadOperators()
-            'clear the current operators
-            SQLCEExecuteSQLStatement("DELETE FROM Operators", strConnectionString)
+            Dim strInserts As New List(Of String)
             Dim iOperatorID As Integer
             For Each dr As DataRow In ds.Tables("Operators").Rows
                 'get the value
                 iOperatorID = CType(dr("ComponentID"), Integer)
                 Dim strOperatorUsername As String = Replace(CType(dr("OperatorUsername"), String), "'", "")
-                Dim strOperatorPassword As String = Replace(CType(dr("OperatorPassword"), String), "'", "")
+                ' Kept hashed, never as typed; see HashPassword.
+                Dim strOperatorPassword As String = HashPassword(Replace(CType(dr("OperatorPassword"), String), "'", ""))
                 'build the insert statement
                 Dim strInsertStatement As String = "INSERT INTO Operators(OperatorID,Username,Password) VALUES(" & iOperatorID & ",'" & strOperatorUsername & "','" & strOperatorPassword & "')"
-                'Insert values to database
-                SQLCEExecuteSQLStatement(strInsertStatement, strConnectionString)
+                strInserts.Add(strInsertStatement)
             Next
+            'clear the current operators, then insert the new ones
+            SQLCEReplaceRows("DELETE FROM Operators", strInserts)
             Return True
         Catch ex As Exception
             Return False
@@ -101,10 +110,9 @@ Public Class frmDownloadsSecurity
         Dim ds As New DataSet
         Try
             ds = ws.DownloadMachineLocations()
-            'clear the current locations
-            SQLCEExecuteSQLStatement("DELETE FROM SecurityLocations", strConnectionString)
+            Dim strInserts As New List(Of String)
             'add a default location
-            SQLCEExecuteSQLStatement("INSERT INTO SecurityLocations (LocationID,LocationName,LocationBarcode,LocationDescription) VALUES(" & 1 & ",'Unknown','Unknown','Unknown')", strConnectionString)
+            strInserts.Add("INSERT INTO SecurityLocations (LocationID,LocationName,LocationBarcode,LocationDescription) VALUES(" & 1 & ",'Unknown','Unknown','Unknown')")
             Dim intLocationID As Integer
             For Each dr As DataRow In ds.Tables("Locations").Rows
                 'get the value
@@ -120,9 +128,10 @@ Public Class frmDownloadsSecurity
 
                 'build insert statement
                 Dim strSQLStatement As String = "INSERT INTO SecurityLocations (LocationID,LocationName,LocationBarcode,LocationDescription) VALUES(" & intLocationID & ",'" & objHansenID & "','" & objMachineBarcode & "','" & strMachineDescription & "')"
-                'Insert values to database
-                SQLCEExecuteSQLStatement(strSQLStatement, strConnectionString)
+                strInserts.Add(strSQLStatement)
             Next
+            'clear the current locations, then insert the new ones
+            SQLCEReplaceRows("DELETE FROM SecurityLocations", strInserts)
             Return True
         Catch ex As Exception
             Return False

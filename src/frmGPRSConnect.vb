@@ -51,6 +51,8 @@ Public Class frmGPRSConnect
             ' Entries are listed in the same order as rasEntries, so SelectedIndex picks the
             ' matching entry.
             Dim entry As RasEntry = rasEntries(Me.lstEntries.SelectedIndex)
+            ' Removed first, so a redial after a timeout does not handle each status twice.
+            RemoveHandler entry.RasStatus, New RasNotificationHandler(AddressOf entry_RasStatus)
             AddHandler entry.RasStatus, New RasNotificationHandler(AddressOf entry_RasStatus)
             Me.cmbStatus.Items.Clear()
 
@@ -61,6 +63,8 @@ Public Class frmGPRSConnect
             ' Dial returns before the connection is up; progress arrives through entry_RasStatus.
             entry.Dial(True, rasDialParams)
         Catch exp As Exception
+            ' The dial never started; the timeout still comes and offers to connect again.
+            MessageBox.Show(exp.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub 'Dial
 
@@ -125,8 +129,9 @@ Public Class frmGPRSConnect
         For i = 0 To rasEntries.Count - 1
             lstList.Items.Add(rasEntries(i).Name)
         Next
-        ' The first entry stays selected until a name is chosen on Load.
-        lstList.SelectedIndex = 0
+        ' The first entry stays selected until a name is chosen on Load. With no entries there is
+        ' nothing to select, and Dial reports that.
+        If lstList.Items.Count > 0 Then lstList.SelectedIndex = 0
 
 
     End Sub

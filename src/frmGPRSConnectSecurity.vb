@@ -63,6 +63,8 @@ Public Class frmGPRSConnectSecurity
         Try
 
             Dim entry As RasEntry = rasEntries(lstEntries.SelectedIndex)
+            ' Removed first, so a redial after a timeout does not handle each status twice.
+            RemoveHandler entry.RasStatus, AddressOf entry_RasStatus
             AddHandler entry.RasStatus, AddressOf entry_RasStatus
             cmbStatus.Items.Clear()
             Dim dialParams As RasDialParams = entry.GetDialParams()
@@ -70,8 +72,8 @@ Public Class frmGPRSConnectSecurity
             dialParams.Password = "<password>"
             entry.Dial(True, dialParams)
         Catch ex As Exception
-
-
+            ' The dial never started; the timeout still comes and offers to connect again.
+            MessageBox.Show(ex.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
     Private Sub entry_RasStatus(ByVal hConn As Integer, ByVal State As RasConnState, ByVal ErrorCode As RasError)
@@ -146,8 +148,9 @@ Public Class frmGPRSConnectSecurity
         For i = 0 To Me.rasEntries.Count - 1
             lstList.Items.Add(rasEntries(i).Name)
         Next
-        ' Dial reads this selection, so at least one phonebook entry is needed.
-        lstList.SelectedIndex = 0
+        ' Dial reads this selection; with no phonebook entries there is nothing to select, and
+        ' Dial reports that.
+        If lstList.Items.Count > 0 Then lstList.SelectedIndex = 0
     End Sub
 
     Private Sub LoadDevices()

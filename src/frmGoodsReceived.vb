@@ -51,7 +51,7 @@ Public Class frmGoodsReceived
             intLocation = CheckCurrentLocationID()
             lblLocation.Text = GetLocationName()
 
-            ' Timer1_Tick closes the form on its first tick. User actions below re-assign this
+            ' Timer1_Tick closes the form on its first tick. User actions below restart this
             ' interval.
             Timer1.Interval = closeFormTimer
             Timer1.Enabled = True
@@ -115,7 +115,7 @@ Public Class frmGoodsReceived
 
     Private Sub txtCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCode.GotFocus
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             ' Entering the code box resets every field and the grid selection. Moving focus here
             ' therefore discards a row picked for delete.
             DefaultValues()
@@ -130,7 +130,7 @@ Public Class frmGoodsReceived
 
     Private Sub dgScanBarcode_Click1(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgScanBarcode.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             ' Grid columns follow PopulateDG: ID, Code, Serial, Quantity. The ID column has width
             ' 0 but is still index 0.
@@ -184,7 +184,7 @@ Public Class frmGoodsReceived
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             Dim strSQL As String
             Dim result As DialogResult
 
@@ -213,7 +213,7 @@ Public Class frmGoodsReceived
 #Region "Enter Button"
     Private Sub btnEnter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             If CheckValidForm() = True Then
                 ' These locals shadow the fields of the same name, so entering an item never
@@ -367,8 +367,8 @@ Public Class frmGoodsReceived
             Throw New Exception(ex.Message)
         Finally
             ds.Dispose()
-            sqlReader.Close()
-            sqlComm.Dispose()
+            If sqlReader IsNot Nothing Then sqlReader.Close()
+            If sqlComm IsNot Nothing Then sqlComm.Dispose()
             sqlConn.Close()
         End Try
     End Sub
@@ -399,7 +399,7 @@ Public Class frmGoodsReceived
 
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
 
-        Timer1.Interval = closeFormTimer
+        ResetCloseFormTimer(Timer1)
 
         Dim strData As String = ""
 

@@ -57,6 +57,7 @@ Public Class frmJobList
 
             Dim formJobViewDetails As New frmJobViewDetails
             formJobViewDetails.ShowDialog()
+            formJobViewDetails.Dispose()
 
             Call PopulateDG()
             Call JobNumber()
@@ -71,9 +72,9 @@ Public Class frmJobList
 
     Private Sub dgJobList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgJobList.Click
         Try
-            ' Each user action writes closeFormTimer back into Interval, so the inactivity period
-            ' is counted from that action.
-            Timer1.Interval = closeFormTimer
+            ' Each user action restarts the idle timer, so the inactivity period is counted from
+            ' that action.
+            ResetCloseFormTimer(Timer1)
 
             intIndex = dgJobList.CurrentRowIndex
 
@@ -166,6 +167,7 @@ Public Class frmJobList
     Private Sub btnUpdateDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdateDevice.Click
         Dim bolOK As Boolean
         Dim bolMore As Boolean
+        Dim bolFailed As Boolean = False
         Dim strSQLStatement As String
 
         bolOK = False
@@ -196,6 +198,7 @@ Public Class frmJobList
                     bolOK = True
                 Catch ex As Exception
                     bolOK = False
+                    bolFailed = True
                 End Try
             Else
 
@@ -212,6 +215,7 @@ Public Class frmJobList
                     bolOK = True
                 Else
                     bolOK = False
+                    bolFailed = True
                 End If
             Else
 
@@ -230,12 +234,13 @@ Public Class frmJobList
                     SetNewJobNumber("0New1")
                 Else
                     bolOK = False
+                    bolFailed = True
                 End If
             Else
 
             End If
-            ' bolOK keeps only the latest step's result, so this step's value is the one tested
-            ' below.
+            ' bolOK keeps only the latest step's result; a failed upload above is kept in
+            ' bolFailed.
             If intRegionID > 0 Then
                 clsJobUpdate.getJobs(intRegionID)
                 bolOK = True
@@ -244,12 +249,12 @@ Public Class frmJobList
             End If
             Call PopulateDG()
 
-            If bolOK Then
+            If bolOK And Not bolFailed Then
 
             Else
-                ' With bolMore set, nothing is shown, so "Update failed" appears only when nothing
-                ' was pending locally.
-                If Not bolMore Then
+                ' A failed upload is always reported. Otherwise, with bolMore set, nothing is shown,
+                ' so "Update failed" appears only when nothing was pending locally.
+                If Not bolMore Or bolFailed Then
                     MessageBox.Show("Update failed", "Update failed", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
                 Else
@@ -261,7 +266,10 @@ Public Class frmJobList
 
             MessageBox.Show("btnUpdate_Click:" & ex.Message, "frmMainMenu", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         End Try
-        ' This sits outside the Try, so the wait cursor is cleared after errors too.
+        ' This sits outside the Try, so the wait cursor is cleared and the idle timer restarted
+        ' after errors too.
         Cursor.Current = Cursors.Default
+        Timer1.Interval = closeFormTimer
+        Timer1.Enabled = True
     End Sub
 End Class

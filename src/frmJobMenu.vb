@@ -20,6 +20,7 @@ Public Class frmJobMenu
                 Me.Timer1.Enabled = False
                 Dim frm As New frmJobRegions
                 frm.ShowDialog()
+                frm.Dispose()
 
                 ' strRegion is read again after the dialog returns. If it is still empty, the
                 ' label shows no region and both job buttons refuse to open their screens.
@@ -61,6 +62,7 @@ Public Class frmJobMenu
 
             Dim frm As New frmJobRegions
             frm.ShowDialog()
+            frm.Dispose()
 
             Me.lblRegion.Text = "REGION : " & strRegion
 
@@ -88,6 +90,7 @@ Public Class frmJobMenu
             Else
                 Dim frm As New frmJobList
                 frm.ShowDialog()
+                frm.Dispose()
             End If
 
             Me.Timer1.Interval = closeFormTimer
@@ -112,12 +115,14 @@ Public Class frmJobMenu
                 Dim result As DialogResult
 
                 result = frm.ShowDialog()
+                frm.Dispose()
 
                 ' The job list opens only when frmJobNew returns OK. A cancelled job goes straight
                 ' back to the menu.
                 If result = Windows.Forms.DialogResult.OK Then
                     Dim frmJobs As New frmJobList
                     frmJobs.ShowDialog()
+                    frmJobs.Dispose()
                 End If
             End If
 

@@ -65,6 +65,7 @@ Public Class frmJobNew
 
             Dim fCodes As New frmProblemCodes
             fCodes.ShowDialog()
+            fCodes.Dispose()
             'reset timer to close the form
             Timer1.Interval = closeFormTimer
             Timer1.Enabled = True
@@ -119,9 +120,8 @@ Public Class frmJobNew
             Dim strLocation As String
             Dim strComments As String
 
-            ' Only an empty box is rejected. Spaces alone pass here and are trimmed to an empty
-            ' location below.
-            If txtLocation.Text = "" Then
+            ' An empty box, or spaces alone, is rejected; the location is trimmed below.
+            If txtLocation.Text.Trim = "" Then
                 MessageBox.Show("Machine location is a required field", "Location", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Else
                 vStatus = MessageBox.Show("Are you sure you want to create new job?", "New Job", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
@@ -129,6 +129,12 @@ Public Class frmJobNew
                 If vStatus = System.Windows.Forms.DialogResult.Yes Then
                     'retrieve and increment job number
                     strJobNumber = mdlGeneralMethods.GetNewJobNumber()
+                    ' Keeps the first four characters and adds one to the rest as a number, keeping
+                    ' its width, e.g. "AB121005" becomes "AB121006" and "AB120099" "AB120100". The
+                    ' next number is stored before the job is saved, so a failure below never leaves
+                    ' a saved job whose number is handed out again; if this throws, nothing is saved.
+                    Dim strNextJobNumber As String = strJobNumber.Substring(0, 4) & Format(CInt(strJobNumber.Substring(4) + 1), New String("0"c, strJobNumber.Length - 4))
+                    Call mdlGeneralMethods.SetNewJobNumber(strNextJobNumber)
 
                     'get the location and comments
                     strLocation = txtLocation.Text.Trim
@@ -140,14 +146,6 @@ Public Class frmJobNew
                     ' field is the operator ID and the current location ID, joined by ";".
                     Call clsJobUpdate.insertTimeLog(strJobNumber, Date.Now, "Started", 1, strComments, intOperatorID & ";" & mdlGeneralMethods.CheckCurrentLocationID())
                     Call clsJobUpdate.insertTimeLog(strJobNumber, Date.Now, "On Hold", 1, strComments, intOperatorID & ";" & mdlGeneralMethods.CheckCurrentLocationID())
-
-                    ' Keeps the first four characters and adds one to the rest as a number, e.g.
-                    ' "AB121005" becomes "AB121006". Zeros at the start of the numeric part are
-                    ' not kept ("AB120099" becomes "AB12100"). If this throws, the job and its
-                    ' time logs are already saved but the next number is not stored and the form
-                    ' stays open.
-                    strJobNumber = strJobNumber.Substring(0, 4) & CInt(strJobNumber.Substring(4) + 1)
-                    Call mdlGeneralMethods.SetNewJobNumber(strJobNumber)
 
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 End If

@@ -59,7 +59,7 @@ Public Class frmJobProductsUsed
 
     Private Sub dgProducts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgProducts.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             intIndex = dgProducts.CurrentRowIndex
             If intIndex = -1 Then Exit Sub
 
@@ -76,7 +76,7 @@ Public Class frmJobProductsUsed
 
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             If CheckValidForm() = True Then
                 Dim strBarcode As String = txtBarcode.Text.Trim
                 Dim intQty As Integer = txtQuantity.Text
@@ -96,7 +96,7 @@ Public Class frmJobProductsUsed
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             If intIndex = -1 Then Throw New Exception("Select A Row To Delete")
 
             If MessageBox.Show("Confirm delete " & vbCrLf & "Serial : " & strSerial, "Confirmation", MessageBoxButtons.YesNo, _
@@ -131,7 +131,7 @@ Public Class frmJobProductsUsed
     End Sub
 
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
-        Timer1.Interval = closeFormTimer
+        ResetCloseFormTimer(Timer1)
         Try
             If String.IsNullOrEmpty(Data) Then Exit Sub
             txtBarcode.Text = Data

@@ -109,6 +109,7 @@
         Me.Controls.Add(Me.btnDone)
         Me.Controls.Add(Me.dgCodes)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.KeyPreview = True
         Me.Name = "frmJobResolutionCode"
         Me.Text = "frmJobResolutionCode"
         Me.ResumeLayout(False)

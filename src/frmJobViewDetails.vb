@@ -12,12 +12,12 @@ Public Class frmJobViewDetails
       sSQL = "SELECT * FROM Jobs WHERE ServiceNumber='" & Replace(JobServiceNumber, "'", "''") & "'"
       ds = SQLCEReturnDataSet(sSQL, "JobView")
       ' Only the first matching row is shown; if no job matches, Rows(0) throws and the catch
-      ' shows the message instead.
+      ' shows the message instead. A null description or comment shows as empty text.
       lblDate.Text = (ds.Tables("JobView").Rows(0).Item("DateTimeStamp"))
       lblServiceNumber.Text = (ds.Tables("JobView").Rows(0).Item("ServiceNumber"))
-      txtLocation.Text = (ds.Tables("JobView").Rows(0).Item("JobLocationDescription"))
-      txtProblem.Text = (ds.Tables("JobView").Rows(0).Item("ProblemCodeDescription"))
-      txtComments.Text = (ds.Tables("JobView").Rows(0).Item("Comments"))
+      txtLocation.Text = (ds.Tables("JobView").Rows(0).Item("JobLocationDescription")).ToString
+      txtProblem.Text = (ds.Tables("JobView").Rows(0).Item("ProblemCodeDescription")).ToString
+      txtComments.Text = (ds.Tables("JobView").Rows(0).Item("Comments")).ToString
       ds.Dispose()
     Catch ex As Exception
       MessageBox.Show(ex.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

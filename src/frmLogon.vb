@@ -63,6 +63,7 @@ Public Class frmLogon
             Dim oFrmPassword As New frmPassword
             Dim intResult As DialogResult
             intResult = oFrmPassword.ShowDialog()
+            oFrmPassword.Dispose()
 
             If intResult = Windows.Forms.DialogResult.Yes Then
                 blnAuthenticated = False
@@ -84,9 +85,11 @@ Public Class frmLogon
             Dim oFrmPassword As New frmPassword
             Dim intResult As DialogResult
             intResult = oFrmPassword.ShowDialog()
+            oFrmPassword.Dispose()
             If intResult = Windows.Forms.DialogResult.Yes Then
                 Dim oFrmDownload As New frmDownload()
                 oFrmDownload.ShowDialog()
+                oFrmDownload.Dispose()
             Else
                 '' do nothing
             End If
@@ -133,13 +136,16 @@ Public Class frmLogon
                 strPass = txtPassword.Text.Trim() '' remove any whitespace
 
                 '' Query Table for User information
-                Dim strSQL As String = "SELECT OperatorID,Username FROM Operators WHERE Username='" & strUser.Replace("'", "''") & "' AND Password='" & strPass.Replace("'", "''") & "'"
+                Dim strSQL As String = "SELECT OperatorID,Username,Password FROM Operators WHERE Username='" & strUser.Replace("'", "''") & "'"
                 ds = SQLCEReturnDataSet(strSQL, "Operators") '' search against operators table
 
                 For Each objDr As DataRow In ds.Tables("Operators").Rows
-                    blnAuthenticated = True
-                    intOperatorID = CInt(objDr.Item("OperatorID")) '' save user OperatorID for the session
-                    strUserName = objDr.Item("Username").ToString
+                    '' passwords are kept hashed: the one typed is hashed with the stored salt and compared exactly
+                    If HashPassword(strPass, objDr.Item("Password").ToString) = objDr.Item("Password").ToString Then
+                        blnAuthenticated = True
+                        intOperatorID = CInt(objDr.Item("OperatorID")) '' save user OperatorID for the session
+                        strUserName = objDr.Item("Username").ToString
+                    End If
                 Next
 
                 EnableAllControls() '' Re-enable all controls
@@ -148,7 +154,7 @@ Public Class frmLogon
                     Dim strInsertOperatorTimeSheet As String
                     strInsertOperatorTimeSheet = "INSERT INTO OperatorTimeSheet(OperatorID, Action, DateTimeStamp, Notes) " & _
                         "VALUES (" & intOperatorID & ",'User Logon', " & _
-                        "CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'')"
+                        "CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
 
                     SQLCEExecuteSQLStatement(strInsertOperatorTimeSheet, strConnectionString)
 

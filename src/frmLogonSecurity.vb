@@ -78,6 +78,7 @@ Public Class frmLogonSecurity
             Dim result As DialogResult
             'Password form returns dialog result
             result = frmPassword.ShowDialog()
+            frmPassword.Dispose()
             'Display Password form and ask for a password to continue
             If result = Windows.Forms.DialogResult.Yes Then
                 'If Password validated
@@ -104,12 +105,14 @@ Public Class frmLogonSecurity
             Dim result As DialogResult
             'Password form returns dialog result
             result = frmPassword.ShowDialog()
+            frmPassword.Dispose()
             'Display Password form and ask for a password to continue
             If result = Windows.Forms.DialogResult.Yes Then
                 'If Password validated
                 'Open Download form
                 Dim frmDLoad As New frmDownloadsSecurity
                 frmDLoad.ShowDialog()
+                frmDLoad.Dispose()
             Else
                 'Do nothing
             End If
@@ -151,19 +154,21 @@ Public Class frmLogonSecurity
                 'Username and password from sign in screen
                 Username = Me.txtUsername.Text.Trim
                 Password = Me.txtPassword.Text.Trim
-                'Select OperatorID,Username from Operators table where username and password match
-                SQLstring = "SELECT OperatorID,Username FROM Operators WHERE Username='" & Username.Replace("'", "''") & "' AND Password='" & Password.Replace("'", "''") & "'"
+                'Select OperatorID,Username and the hashed password from Operators table where username matches
+                SQLstring = "SELECT OperatorID,Username,Password FROM Operators WHERE Username='" & Username.Replace("'", "''") & "'"
                 'Call SQLCEReturnDataSet function and fill dataset with return values
                 ds = SQLCEReturnDataSet(SQLstring, "Operators")
                 'Read values from dataset
-                'where Logon and Password match values are returned
-                'if no match then the dataset is empty
+                'a row matches when the password typed, hashed with the stored salt, equals the stored hash
+                'if no match then nobody is authenticated
                 For Each rows As DataRow In ds.Tables("Operators").Rows
-                    blnAuthenticated = True
-                    'Store Operator's ID number in public variable
-                    intOperatorID = CType(rows("OperatorID"), Integer)
-                    'Store Username in public variable
-                    strUserName = rows("Username").ToString
+                    If HashPassword(Password, rows("Password").ToString) = rows("Password").ToString Then
+                        blnAuthenticated = True
+                        'Store Operator's ID number in public variable
+                        intOperatorID = CType(rows("OperatorID"), Integer)
+                        'Store Username in public variable
+                        strUserName = rows("Username").ToString
+                    End If
                 Next
                 'Allow other controls to be enabled when authenticated
                 EnableAllControls()
@@ -172,7 +177,7 @@ Public Class frmLogonSecurity
                 'Update Time Sheet based on user action
                 If (blnAuthenticated) Then
                     Dim strSQLUpdate As String
-                    strSQLUpdate = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User Logon', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'')"
+                    strSQLUpdate = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User Logon', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
                     SQLCEExecuteSQLStatement(strSQLUpdate, strConnectionString)
                     'If username and password match values in database
                     'Close form DialogResult OK

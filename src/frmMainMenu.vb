@@ -239,6 +239,7 @@ Public Class frmMainMenu
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         Dim bolSuccess As Boolean = False
         Dim bolDataNotCommited As Boolean = False
+        Dim bolUploadFailed As Boolean = False
         Dim strSQLCEGetRowCount As String = ""
 
         Try
@@ -273,6 +274,7 @@ Public Class frmMainMenu
                     bolSuccess = True
                 Catch ex As Exception
                     bolSuccess = False
+                    bolUploadFailed = True
                 End Try
             Else
 
@@ -287,6 +289,7 @@ Public Class frmMainMenu
                     bolSuccess = True
                 Else
                     bolSuccess = False
+                    bolUploadFailed = True
                 End If
             Else
             End If
@@ -302,6 +305,7 @@ Public Class frmMainMenu
                     SetNewJobNumber("0New1")
                 Else
                     bolSuccess = False
+                    bolUploadFailed = True
                 End If
             Else
             End If
@@ -323,13 +327,14 @@ Public Class frmMainMenu
             End Try
 
             ' Each step overwrites bolSuccess, so by here it holds only the outcome of the clock
-            ' sync. When that fails but some pending data existed, the success text with (blDNC)
-            ' is still shown.
+            ' sync; a failed upload is kept in bolUploadFailed and reported as a failed update.
+            ' When only the clock sync fails but some pending data was sent, the success text
+            ' with (blDNC) is shown.
             EnableAllControls()
-            If bolSuccess Then
+            If bolSuccess And Not bolUploadFailed Then
                 Me.lblMsg.Text = "Update Successful(blSuccess)"
             Else
-                If Not bolDataNotCommited Then
+                If Not bolDataNotCommited Or bolUploadFailed Then
                     Me.lblMsg.Text = "Update failed"
                 Else
                     Me.lblMsg.Text = "Update Successful(blDNC)"
@@ -364,16 +369,18 @@ Public Class frmMainMenu
             ' timesheet batch.
             Dim strSQLCEInsertRecord As String = "INSERT INTO OperatorTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" + _
                 CType(intOperatorID, String) + ",'User Logoff', CONVERT(DATETIME, '" + _
-                Format(Now, "yyyy-MM-dd hh:mm:ss tt") + "', 102),'')"
+                Format(Now, "yyyy-MM-dd HH:mm:ss") + "', 102),'')"
             SQLCEExecuteSQLStatement(strSQLCEInsertRecord, strConnectionString)
 
             Cursor.Current = Cursors.WaitCursor
             Dim isInsertComplete As Boolean = False
+            Dim iAttemptCounter As Integer = 0
 
             ' Each pass starts as complete and becomes incomplete only when the send throws.
-            ' A failed send redials and repeats the pass until the server accepts the sheet, or
-            ' until the user gives up on the dial-up screen.
-            While Not isInsertComplete
+            ' A failed send redials and repeats the pass until the server accepts the sheet,
+            ' until the user gives up on the dial-up screen, or after three failed sends; the
+            ' sheet then stays for the next update.
+            While Not isInsertComplete And iAttemptCounter < 3
 
                 ' The form is disabled during the blocking web call and enabled again at the end
                 ' of every pass, so the user cannot press buttons mid-upload.
@@ -393,6 +400,7 @@ Public Class frmMainMenu
                         isInsertComplete = True
                     Catch ex As Exception
                         isInsertComplete = False
+                        iAttemptCounter = iAttemptCounter + 1
                     End Try
                 Else
 
@@ -454,7 +462,7 @@ Public Class frmMainMenu
             ' logoff.
             Dim strSQLCEInsertRecord As String = "INSERT INTO OperatorTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" + _
                 CType(intOperatorID, String) + ",'User TimeOut', CONVERT(DATETIME, '" + _
-                Format(Now, "yyyy-MM-dd hh:mm:ss tt") + "', 102),'')"
+                Format(Now, "yyyy-MM-dd HH:mm:ss") + "', 102),'')"
             SQLCEExecuteSQLStatement(strSQLCEInsertRecord, strConnectionString)
 
             Dim frmTimeOut As frmTimeOut = New frmTimeOut

@@ -56,7 +56,7 @@ Public Class frmMainMenuSecurity
     Private Sub btnTimeOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTimeOut.Click
         Try
             'Record the time out details
-            Dim strSelect As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeOut', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'')"
+            Dim strSelect As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeOut', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
 
             ' The row is written before the time-out dialog opens, so the time-out is recorded
             ' even if the dialog fails.
@@ -76,9 +76,11 @@ Public Class frmMainMenuSecurity
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim blnSuccess As Boolean = False
-            ' There is no attempt limit here. The loop ends when the last pass finishes with
-            ' blnSuccess True, or when the user gives up on the dial-up screen.
-            While blnSuccess = False
+            Dim iAttemptCounter As Integer = 0
+            ' The loop ends when a pass finishes with blnSuccess True, when the user gives up on
+            ' the dial-up screen, or after three failed passes; what was not sent stays for the
+            ' next update.
+            While blnSuccess = False And iAttemptCounter < 3
                 'If the device has not been synched then dont allow any more entries
                 DisableAllControls()
                 'Update all time sheet entries
@@ -106,7 +108,6 @@ Public Class frmMainMenuSecurity
                         'Delete all TimeSheet entries because they have just been synched
                         Dim strSelect As String = "DELETE FROM SecurityTimeSheet"
                         SQLCEExecuteSQLStatement(strSelect, strConnectionString)
-                        blnSuccess = True
                     Catch ex As Exception
                         blnSuccess = False
 
@@ -132,7 +133,6 @@ Public Class frmMainMenuSecurity
                         'Delete all Datasend entries because they have just been synched
                         Dim strSelect As String = "DELETE FROM SecurityDatasend"
                         SQLCEExecuteSQLStatement(strSelect, strConnectionString)
-                        blnSuccess = True
 
                     Catch ex As Exception
                         blnSuccess = False
@@ -145,7 +145,6 @@ Public Class frmMainMenuSecurity
 
                 objClass = New clsJobUpdate
                 If objClass.doJobUpdateToPC = True Then
-                    blnSuccess = True
                     ' The job number is reset only after doJobUpdateToPC reports success.
                     SetNewJobNumber("0New1")
                 Else
@@ -157,9 +156,8 @@ Public Class frmMainMenuSecurity
                     Dim objDate As clsSetDateTime = New clsSetDateTime
                     Dim dtNow As DateTime = ws.SynchDateTime()
                     objDate.SetTime(dtNow)
-                    ' Every step assigns blnSuccess, so the value tested at the end of the pass is
-                    ' the one left by the clock step.
-                    blnSuccess = True
+                    ' A step only ever sets blnSuccess to False, so a failure earlier in the pass
+                    ' is not hidden by a later step that succeeds.
                 Catch ex As Exception
                     blnSuccess = False
                 End Try
@@ -169,6 +167,7 @@ Public Class frmMainMenuSecurity
                 EnableAllControls()
 
                 If blnSuccess = False Then
+                    iAttemptCounter = iAttemptCounter + 1
                     If ConnectGPRS() = False Then
                         blnSuccess = True
                     End If
@@ -192,7 +191,7 @@ Public Class frmMainMenuSecurity
 
         Try
             'Record the log out details
-            Dim strSelect As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User Logoff', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'')"
+            Dim strSelect As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User Logoff', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
 
             ' The log-off row is inserted before the upload loop, so it is sent along with the
             ' other timesheet rows.
@@ -225,9 +224,9 @@ Public Class frmMainMenuSecurity
                         'Delete all TimeSheet entries because they have just been synched
                         Dim strDelete As String = "DELETE FROM SecurityTimeSheet"
                         SQLCEExecuteSQLStatement(strDelete, strConnectionString)
-                        blnSuccess = True
                         ' Any successful upload resets the count, so only failures in a row use up
-                        ' the three attempts.
+                        ' the three attempts. blnSuccess is left as it is, so a failure in the same
+                        ' pass is not hidden.
                         iAttemptCounter = 0
                     Catch ex As Exception
                         iAttemptCounter = iAttemptCounter + 1
@@ -252,7 +251,6 @@ Public Class frmMainMenuSecurity
                         'Delete all Datasend entries because they have just been synched
                         Dim strDelete As String = "DELETE FROM SecurityDatasend"
                         SQLCEExecuteSQLStatement(strDelete, strConnectionString)
-                        blnSuccess = True
                         iAttemptCounter = 0
 
                     Catch ex As Exception
@@ -281,6 +279,7 @@ Public Class frmMainMenuSecurity
             ' After log-off, the logon dialog is shown again for the next operator. Cancel, or
             ' Abort from Exit, closes the menu.
             Dim dr As DialogResult = objFrmLogOnSecurity.ShowDialog()
+            objFrmLogOnSecurity.Dispose()
             Select Case dr
                 Case Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult.Abort
                     Me.Close()

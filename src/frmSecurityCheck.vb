@@ -70,18 +70,19 @@ Public Class frmSecurityCheck
             _Sql = "DELETE FROM SecurityDatasend WHERE dsLocationBarcode='" & Replace(record, "'", "''") & "'"
             SQLCEExecuteSQLStatement(_Sql, strConnectionString)
 
-            ' The time is sent as text on a 12-hour clock with an AM/PM marker; for example,
-            ' 14:05:09 is written as "02:05:09 PM".
+            ' The time is sent as text on the 24-hour clock; for example, 14:05:09 is written as
+            ' "14:05:09" whatever the device culture's AM/PM designators are.
             _Sql = "INSERT INTO SecurityDatasend(dsDateTimeStamp,dsLocationBarcode,dsOperatorID,dsNotes,dsStaff) " & _
-                    "VALUES (CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'" & _
+                    "VALUES (CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'" & _
                     Replace(txtLocBarcode.Text.Trim, "'", "''") & "'," & intOperatorID & ",'','" & Replace(strUserLogonName, "'", "''") & "')"
             SQLCEExecuteSQLStatement(_Sql, strConnectionString)
 
             'Repopulate dgSecurity datagrid
             Call PopulateDG()
 
-            'Reset controls
+            'Reset controls, and the grid selection with them, so Details asks for a row again
             Call DefaultControls()
+            intIndex = -1
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -19,8 +19,9 @@ Public Class frmSecurityDetails
         Try
             Dim frmNew As New frmJobNew
             frmNew.ShowDialog()
+            frmNew.Dispose()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
     Private Sub btnKeyboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKeyboard.Click

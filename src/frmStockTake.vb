@@ -81,7 +81,7 @@ Public Class frmStockTake
     Private Sub txtBarcode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBarcode.GotFocus
 
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             DefaultValues()
 
@@ -93,7 +93,7 @@ Public Class frmStockTake
     Private Sub dgScanBarcode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgScanBarcode.Click
 
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             intIndex = dgScanBarcode.CurrentRowIndex
 
@@ -120,9 +120,9 @@ Public Class frmStockTake
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
 
         Try
-            ' Each user action sets the interval again, counting as activity for the inactivity
+            ' Each user action restarts the idle timer, counting as activity for the inactivity
             ' close.
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             Dim strSQL As String
 
@@ -160,7 +160,7 @@ Public Class frmStockTake
     End Sub
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
 
             ' DefaultValues sets intIndex back to -1, so each delete needs a fresh click on a grid
             ' row.
@@ -214,7 +214,7 @@ Public Class frmStockTake
     End Sub
     Private Sub clsScanner_DataRead(ByVal Data As String) Handles clsScanner.DataRead
 
-        Timer1.Interval = closeFormTimer
+        ResetCloseFormTimer(Timer1)
 
         Try
 

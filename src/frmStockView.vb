@@ -61,7 +61,7 @@ Public Class frmStockView
     End Sub
     Private Sub txtBarcode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
@@ -74,7 +74,7 @@ Public Class frmStockView
         Dim intTentative As Integer
         Dim strReturn As String = ""
         Try
-            Timer1.Interval = closeFormTimer
+            ResetCloseFormTimer(Timer1)
             ' The timer is off during the download so a tick cannot close the form partway
             ' through; Finally turns it back on.
             Timer1.Enabled = False
@@ -100,9 +100,9 @@ Public Class frmStockView
             End While
             WriteLog("downloading inventory- " & blnSuccess)
             If blnSuccess = True Then
-                ' The local table is cleared only after a successful download, so a failed
-                ' download leaves the previous copy in place.
-                SQLCEExecuteSQLStatement("DELETE FROM Inventory", strConnectionString)
+                ' The local table is cleared only after a successful download and once every row
+                ' has been read, so a failed download or an unreadable row leaves the previous copy.
+                Dim strInserts As New List(Of String)
                 For Each row As DataRow In ds.Tables("Inventory").Rows()
                     ' Values are joined straight into the SQL text, so single quotes are stripped
                     ' to keep the literal closed; "O'Neil" is stored as "ONeil".
@@ -111,8 +111,9 @@ Public Class frmStockView
                     intStock = row("ProductQuantity")
                     intLocationID = row("ProductLocationID")
                     strSQL = "INSERT INTO Inventory(dsInventoryBarcode,dsInventoryDescription,dsLocationID,dsInventoryQuantity) VALUES('" & strCode & "','" & strDesc & "'," & intLocationID & "," & intStock & ")"
-                    SQLCEExecuteSQLStatement(strSQL, strConnectionString)
+                    strInserts.Add(strSQL)
                 Next
+                SQLCEReplaceRows("DELETE FROM Inventory", strInserts)
                 lblLocation.Text = "Download Inventory Successfully"
                 Application.DoEvents()
                 PopulateDG(intLocation)

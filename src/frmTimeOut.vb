@@ -10,8 +10,8 @@ Public Class frmTimeOut
 
     Private Sub btnTimeIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTimeIn.Click
         Try
-            ' hh is the 12-hour clock, so the tt AM/PM suffix is what keeps 2 PM apart from 2 AM.
-            Dim strSQL As String = "INSERT INTO OperatorTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeIn', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'')"
+            ' HH is the 24-hour clock, so 2 PM stays apart from 2 AM in any culture.
+            Dim strSQL As String = "INSERT INTO OperatorTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeIn', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
             SQLCEExecuteSQLStatement(strSQL, strConnectionString)
             ' Closes only after the insert succeeds; with no control box, Time In is the only way
             ' off this screen.

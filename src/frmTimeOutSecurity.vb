@@ -10,8 +10,8 @@ Public Class frmTimeOutSecurity
 
     Private Sub btnTimeIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTimeIn.Click
         Try
-            ' Same 12-hour stamp as the operator screen, but written to SecurityTimeSheet.
-            Dim strSQL As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeIn', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "', 102),'')"
+            ' Same 24-hour stamp as the operator screen, but written to SecurityTimeSheet.
+            Dim strSQL As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeIn', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
             SQLCEExecuteSQLStatement(strSQL, strConnectionString)
             ' Closes only after the insert succeeds; on failure the screen stays up so Time In can
             ' be pressed again.

@@ -49,6 +49,7 @@ Public Class frmTransfer
             Timer1.Dispose()
             Dim objForm As New frmCheckIn
             objForm.ShowDialog()
+            objForm.Dispose()
             Me.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -62,6 +63,7 @@ Public Class frmTransfer
             Timer1.Dispose()
             Dim objForm As New frmCheckOut
             objForm.ShowDialog()
+            objForm.Dispose()
             Me.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

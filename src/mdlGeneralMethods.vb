@@ -249,6 +249,37 @@ Module mdlGeneralMethods
         Return Regex.Replace(strIn, "[^\w\.@-]", " ")
     End Function
 
+    ''' <summary>
+    ''' Operator passwords are kept in this form: 8 characters of random salt, then 12 of a PBKDF2
+    ''' hash of the password with that salt, 20 characters in all as the Password column holds. Given
+    ''' the stored value, its salt is used again, so the result equals it only for the same password.
+    ''' </summary>
+    Public Function HashPassword(ByVal strPassword As String, Optional ByVal strStored As String = "") As String
+        Dim strSalt As String = Left(strStored, 8)
+        If strSalt.Length < 8 Then
+            Dim bytSalt(5) As Byte
+            Using rng As New Security.Cryptography.RNGCryptoServiceProvider
+                rng.GetBytes(bytSalt)
+            End Using
+            strSalt = Convert.ToBase64String(bytSalt)
+        End If
+        Using pbkdf2 As New Security.Cryptography.Rfc2898DeriveBytes(strPassword, Encoding.UTF8.GetBytes(strSalt), 10000)
+            Return strSalt & Convert.ToBase64String(pbkdf2.GetBytes(9))
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Sets a screen's idle timer to closeFormTimer and, when it is running, counts it again from
+    ''' now: giving Interval the value it already has does not restart it.
+    ''' </summary>
+    Public Sub ResetCloseFormTimer(ByVal tmr As Windows.Forms.Timer)
+        tmr.Interval = closeFormTimer
+        If tmr.Enabled Then
+            tmr.Enabled = False
+            tmr.Enabled = True
+        End If
+    End Sub
+
 #End Region
 
 #Region "SQL Language Execution Methods"
@@ -272,7 +303,7 @@ Module mdlGeneralMethods
         Catch ex As SqlCeException
             ShowErrors(ex)
         Catch ex As Exception
-            ShowErrors(CType(ex, SqlCeException))
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
             If ceEngine IsNot Nothing Then ceEngine.Dispose()
         End Try
@@ -329,7 +360,8 @@ Module mdlGeneralMethods
                 strSQLCheck = "SELECT * FROM INFORMATION_SCHEMA.TABLES" & " " & "WHERE " & " TABLE_NAME = '" & Replace(strTableName, "'", "''") & "'"
                 'Execute the statement
                 dsData = SQLCEReturnDataSet(strSQLCheck, "")
-                intTablesCount = dsData.Tables(0).Rows.Count
+                ' A failed query, already shown, returns no table and counts as no match.
+                If dsData.Tables.Count > 0 Then intTablesCount = dsData.Tables(0).Rows.Count
             End If
             ' A table counts as existing only when exactly one schema row matches. A missing
             ' database file leaves the count at 0, giving False.
@@ -372,7 +404,7 @@ Module mdlGeneralMethods
         Catch ex As SqlCeException
             ShowErrors(ex)
         Catch ex As Exception
-            ShowErrors(CType(ex, SqlCeException))
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
             If ceDataAdapter IsNot Nothing Then ceDataAdapter.Dispose()
             If ceConnection IsNot Nothing Then ceConnection.Close()
@@ -471,12 +503,23 @@ Module mdlGeneralMethods
                 ceCommand.ExecuteNonQuery()
             End If
 
-        Catch ex As Exception
-            ShowErrors(CType(ex, SqlCeException))
+        Catch ex As SqlCeException
+            ShowErrors(ex)
         Finally
             If ceCommand IsNot Nothing Then ceCommand.Dispose()
             If ceConnection IsNot Nothing Then ceConnection.Close()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Empties a downloaded table and fills it again. Callers build every insert before calling, so
+    ''' a row that cannot be read leaves the previous copy in place.
+    ''' </summary>
+    Public Sub SQLCEReplaceRows(ByVal strDelete As String, ByVal strInserts As List(Of String))
+        SQLCEExecuteSQLStatement(strDelete, strConnectionString)
+        For Each strInsert As String In strInserts
+            SQLCEExecuteSQLStatement(strInsert, strConnectionString)
+        Next
     End Sub
 
     Public Sub SQLCEDropTable(ByVal strTable As String, ByVal strConnectionStringCE As String)

@@ -45,9 +45,11 @@ Public Module Harness
         strConnectionString = "Data Source=" & file
     End Sub
 
-    Public Sub StartService()
+    ''' <summary>Starts the service on a fresh copy of the sample data, or with keepData on the data file as it is.</summary>
+    Public Sub StartService(Optional ByVal keepData As Boolean = False)
+        If service IsNot Nothing Then StopService()
         ServiceDataFile = Path.Combine(Folder, "SmsData.xml")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmsData.xml"), ServiceDataFile, True)
+        If Not keepData Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmsData.xml"), ServiceDataFile, True)
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
@@ -62,6 +64,16 @@ Public Module Harness
     Private Sub Finish(ByVal sender As Object, ByVal e As EventArgs)
         StopService()
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>Restarts the service on its data file as the change leaves it.</summary>
+    Public Sub ChangeServiceData(ByVal change As Action(Of DataSet))
+        StopService()
+        Dim data As New DataSet
+        data.ReadXml(ServiceDataFile, XmlReadMode.ReadSchema)
+        change(data)
+        data.WriteXml(ServiceDataFile, XmlWriteMode.WriteSchema)
+        StartService(True)
     End Sub
 
     Public Sub StopService()
@@ -146,6 +158,37 @@ Public Module Harness
                        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {args})
                        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {args})
                    End Sub, answers)
+    End Function
+
+    ''' <summary>Presses a key while a control of the form has focus: the key reaches that control first.</summary>
+    Public Function PressOn(ByVal control As Control, ByVal key As Keys, ByVal ParamArray answers As DialogResult()) As List(Of String)
+        Return Run(Sub()
+                       Dim msg As Message = Message.Create(control.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+                       GetType(Control).GetMethod("ProcessKeyMessage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {msg})
+                   End Sub, answers)
+    End Function
+
+    ''' <summary>Lets the screens run, timers included, for that many milliseconds.</summary>
+    Public Sub Wait(ByVal milliseconds As Integer)
+        Run(Sub()
+                Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
+                Do While Date.Now < until
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Loop
+            End Sub)
+    End Sub
+
+    ''' <summary>Counts each dial-up screen of type T that opens while Run works; at the count stopAt the service starts again.</summary>
+    Public Function CountDials(Of T As Form)(ByVal stopAt As Integer) As HashSet(Of Form)
+        Dim dials As New HashSet(Of Form)
+        Dim watch As Action = Nothing
+        watch = Sub() WhenShown(Of T)(Sub(f)
+                                          If dials.Add(f) AndAlso dials.Count = stopAt Then StartService(True)
+                                          watch()
+                                      End Sub)
+        watch()
+        Return dials
     End Function
 
     ''' <summary>Clicks a control that is no button, such as a grid row made current.</summary>

@@ -122,4 +122,111 @@ Public Class JobTests
         Assert.Contains("SR9001", listed)
         Assert.DoesNotContain("0New9", listed)
     End Sub
+
+    <Fact>
+    Public Sub NewJobNumbersKeepTheWidthOfTheirNumber()
+        SetNewJobNumber("0New05")
+        Try
+            Dim frm As New frmJobNew
+            frm.Show()
+            frm.txtLocation.Text = "M2001"
+            Click(frm.btnDone, DialogResult.Yes)
+            frm.Close()
+            Assert.Equal("0New06", GetNewJobNumber())
+        Finally
+            SQLCEExecuteSQLStatement("DELETE FROM Jobs WHERE ServiceNumber='0New05'", strConnectionString)
+            SQLCEExecuteSQLStatement("DELETE FROM Timelog WHERE ServiceNumber='0New05'", strConnectionString)
+            SetNewJobNumber("0New1")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResolutionCodesCloseOnEnterFromTheGrid()
+        Dim frm As New frmJobResolutionCode
+        frm.Show()
+        PressOn(frm.dgCodes, Keys.Enter)
+        Dim closed As Boolean = Not frm.Visible
+        frm.Close()
+        Assert.True(closed)
+    End Sub
+
+    <Fact>
+    Public Sub AJobWithoutCommentsIsStoredListedAndViewed()
+        intRegionID = 2
+        strRegion = "SOUTH"
+        Dim list As New frmJobList
+        list.Show()
+        Click(list.btnUpdateDevice)
+        Dim listed = ListedJobs(list)
+        Dim comments As String = Nothing
+        Dim shown As New List(Of String)
+        If listed.Contains("SR1004") Then
+            list.dgJobList.CurrentRowIndex = Array.IndexOf(listed, "SR1004")
+            ClickOn(list.dgJobList)
+            WhenShown(Of frmJobViewDetails)(Sub(details)
+                                                 comments = details.txtComments.Text
+                                                 details.btnExit.PerformClick()
+                                             End Sub)
+            shown = Click(list.btnSelect)
+        End If
+        list.Close()
+        Assert.Contains("SR1004", listed)
+        Assert.Empty(shown)
+        Assert.Equal("", comments)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateDeviceReportsARefusedStockRowAndTheListStillClosesWhenIdle()
+        intRegionID = 1
+        strRegion = "NORTH"
+        SQLCEExecuteSQLStatement("INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID) VALUES(5,'',2,'JL-1',NULL,1)", strConnectionString)
+        Dim kept As Integer = closeFormTimer
+        closeFormTimer = 1500
+        Dim list As New frmJobList
+        Try
+            list.Show()
+            Assert.Contains("Update failed", Click(list.btnUpdateDevice))
+            Wait(2500)
+            Assert.False(list.Visible)
+        Finally
+            list.Close()
+            closeFormTimer = kept
+            SQLCEExecuteSQLStatement("DELETE FROM Datasend WHERE dsSerial='JL-1'", strConnectionString)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AJobUploadThatCannotBeBuiltSendsAndDeletesNothing()
+        clsJobUpdate.insertProductsUsed("SR7001", Date.Now, "KEEP-1", 1, "")
+        SQLCEExecuteSQLStatement("ALTER TABLE Timelog RENAME TO TimelogAway", strConnectionString)
+        Dim sent As Boolean = True
+        Try
+            Run(Sub() sent = New clsJobUpdate().doJobUpdateToPC())
+        Finally
+            SQLCEExecuteSQLStatement("ALTER TABLE TimelogAway RENAME TO Timelog", strConnectionString)
+        End Try
+        Try
+            Assert.False(sent)
+            Assert.Equal(1, ExecuteScalar("SELECT COUNT(*) FROM ProductsUsed WHERE Serial='KEEP-1'"))
+        Finally
+            SQLCEExecuteSQLStatement("DELETE FROM ProductsUsed WHERE Serial='KEEP-1'", strConnectionString)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobTimesKeepTheAfternoonWhateverTheCulture()
+        Dim culture = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
+        culture.DateTimeFormat.AMDesignator = ""
+        culture.DateTimeFormat.PMDesignator = ""
+        Dim kept = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = culture
+        Try
+            clsJobUpdate.insertTimeLog("SR7002", #12/1/2026 2:05:00 AM#, "Started", 1, "", "1;2")
+            clsJobUpdate.insertTimeLog("SR7002", #12/1/2026 2:05:00 PM#, "On Hold", 1, "", "1;2")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kept
+        End Try
+        Assert.Equal({#12/1/2026 2:05:00 AM#, #12/1/2026 2:05:00 PM#}, Query("SELECT DateTimeStamp FROM Timelog WHERE ServiceNumber='SR7002' ORDER BY Status DESC").Rows.Cast(Of DataRow).Select(Function(r) CDate(r(0))).ToArray())
+        SQLCEExecuteSQLStatement("DELETE FROM Timelog WHERE ServiceNumber='SR7002'", strConnectionString)
+    End Sub
 End Class

@@ -110,7 +110,7 @@ Public Class MenuTests
             Click(menu.btnUpdate)
             Assert.Equal("GPRS", entries)
             Assert.Equal("GPRS", Ras.ActiveConnections.Single().EntryName)
-            Assert.Equal("Update Successful(blDNC)", menu.lblMsg.Text)
+            Assert.Equal("Update failed", menu.lblMsg.Text)
             Assert.Contains("User Logon", TimeSheet())
             menu.Close()
         Finally
@@ -136,6 +136,38 @@ Public Class MenuTests
         Finally
             Environment.SetEnvironmentVariable("RAS_NO_CARRIER", Nothing)
             intGPRSConnect = kept
+            StartService()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpdateDeviceReportsARefusedStockRowAsFailed()
+        Dim menu = LoggedOnMenu()
+        SQLCEExecuteSQLStatement("INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID) VALUES(5,'',2,'MU-1',NULL,1)", strConnectionString)
+        Try
+            Click(menu.btnUpdate)
+            Assert.Equal("Update failed", menu.lblMsg.Text)
+        Finally
+            menu.Close()
+            SQLCEExecuteSQLStatement("DELETE FROM Datasend WHERE dsSerial='MU-1'", strConnectionString)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogOutWithTheServiceDownGivesUpAfterThreeTries()
+        Dim menu = LoggedOnMenu()
+        StopService()
+        Dim kept As Integer = intGPRSModemReset
+        intGPRSModemReset = 0
+        Try
+            Dim dials = CountDials(Of frmGPRSConnect)(4)
+            LogOnWhenAsked("john", "1111")
+            Click(menu.btnLogOut)
+            Assert.Equal(3, dials.Count)
+            Assert.Contains("User Logoff", TimeSheet())
+        Finally
+            menu.Close()
+            intGPRSModemReset = kept
             StartService()
         End Try
     End Sub

@@ -24,9 +24,31 @@ Public Class ProgramTests
     <Fact>
     Public Sub DownloadDataFillsTheTablesAndSetsTheLocation()
         Assert.Equal(2, Query("SELECT * FROM Operators").Rows.Count)
+        ' The passwords are not kept as typed.
+        Assert.Empty(Query("SELECT * FROM Operators WHERE Password IN ('1111', '2222')").Rows)
         Assert.Equal({"Pending", "NORTH", "SOUTH"}, Query("SELECT RegionName FROM Regions ORDER BY RegionID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
         Assert.Equal(2, CheckCurrentLocationID())
         Assert.Equal("REPAIR SHOP", GetLocationName())
+    End Sub
+
+    <Fact>
+    Public Sub ADownloadThatFailsSaysSoAndKeepsThePreviousCopy()
+        ChangeServiceData(Sub(data) data.Tables("Operators").Rows(1)("OperatorPassword") = DBNull.Value)
+        Dim kept As Integer = intGPRSModemReset
+        intGPRSModemReset = 0
+        Try
+            Dim frm As New frmDownload
+            frm.Show()
+            frm.chkOperators.Checked = True
+            Click(frm.btnDownloadData)
+            Dim message As String = frm.lblMsg.Text
+            frm.Close()
+            Assert.Equal("Download Failed.", message)
+            Assert.Equal({"john", "mary"}, Query("SELECT Username FROM Operators ORDER BY OperatorID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
+        Finally
+            intGPRSModemReset = kept
+            StartService()
+        End Try
     End Sub
 
     <Fact>

@@ -37,6 +37,22 @@ Public Class RulesTests
     End Sub
 
     <Fact>
+    Public Sub AStockQueueThatCannotBeReadIsNeitherSentNorCleared()
+        SQLCEExecuteSQLStatement("DELETE FROM Datasend", strConnectionString)
+        SQLCEExecuteSQLStatement("INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID) VALUES(5,'',2,'Q-1',1,1)", strConnectionString)
+        SQLCEExecuteSQLStatement("ALTER TABLE Datasend RENAME TO DatasendAway", strConnectionString)
+        Dim sent As Boolean = True
+        Try
+            Run(Sub() sent = New clsUpdate().doUpdateToPC())
+        Finally
+            SQLCEExecuteSQLStatement("ALTER TABLE DatasendAway RENAME TO Datasend", strConnectionString)
+        End Try
+        Assert.False(sent)
+        Assert.Equal(1, ExecuteScalar("SELECT COUNT(*) FROM Datasend WHERE dsSerial='Q-1'"))
+        SQLCEExecuteSQLStatement("DELETE FROM Datasend", strConnectionString)
+    End Sub
+
+    <Fact>
     Public Sub DatabaseFaultsComeAsSqlServerCompactErrors()
         Assert.Null(ExecuteScalar("SELECT Nothing FROM NoSuchTable"))
         Dim shown = Run(Sub() SQLCEExecuteSQLStatement("INSERT INTO NoSuchTable VALUES (1)", strConnectionString))
@@ -60,8 +76,16 @@ Public Class RulesTests
             Assert.Equal("Download Completed.", frm.lblMsg.Text)
             Assert.Equal(3, frm.cbLocations.Items.Count)
             Assert.Equal(2, ExecuteScalar("SELECT COUNT(*) FROM ResolutionCodes"))
+
+            ' A row that cannot be read: the test says so and the previous copy stays.
+            ChangeServiceData(Sub(data) data.Tables("ResolutionCodes").Rows(1)("Jobs_ResolutionCodesID") = DBNull.Value)
+            Assert.Empty(Click(frm.btnDownloadData))
+            Dim message As String = frm.lblMsg.Text
             frm.Close()
+            Assert.Equal("Download Failed.", message)
+            Assert.Equal(2, ExecuteScalar("SELECT COUNT(*) FROM ResolutionCodes"))
         Finally
+            StartService()
             UseDatabase(kept)
         End Try
     End Sub

@@ -47,6 +47,7 @@ Public Class SecurityTests
     <Fact>
     Public Sub DownloadAndLogonWithTheLogonName()
         Assert.Equal({"Unknown", "H1001", "H1002"}, Query("SELECT LocationName FROM SecurityLocations ORDER BY LocationID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
+        Assert.Empty(Query("SELECT * FROM Operators WHERE Password IN ('1111', '2222')").Rows)
         Dim logon As New frmLogonSecurity
         logon.Show()
         logon.txtUsername.Text = "mary"
@@ -144,5 +145,43 @@ Public Class SecurityTests
         Assert.True(dialled)
         Assert.Empty(TimeSheet())
         Assert.Contains(ServiceRows("SecurityTimeSheet").Cast(Of DataRow), Function(r) CStr(r("Action")) = "User Logon")
+    End Sub
+
+    <Fact>
+    Public Sub UpdateWithTheServiceDownGivesUpAfterThreeTries()
+        Dim menu = LoggedOnMenu()
+        StopService()
+        Dim kept As Integer = intGPRSModemReset
+        intGPRSModemReset = 0
+        Try
+            Dim dials = CountDials(Of frmGPRSConnectSecurity)(4)
+            Click(menu.btnUpdate)
+            Assert.Equal(3, dials.Count)
+            Assert.Contains("User Logon", TimeSheet())
+        Finally
+            menu.Close()
+            intGPRSModemReset = kept
+            StartService()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADownloadThatFailsSaysSoAndKeepsTheLocations()
+        ChangeServiceData(Sub(data) data.Tables("MachineLocations").Rows(1)("ComponentID") = DBNull.Value)
+        Dim kept As Integer = intGPRSModemReset
+        intGPRSModemReset = 0
+        Try
+            Dim download As New frmDownloadsSecurity
+            download.Show()
+            download.chkLocations.Checked = True
+            Click(download.btnDownloadData)
+            Dim message As String = download.lblMsg.Text
+            download.Close()
+            Assert.Equal("Download Failed.", message)
+            Assert.Equal(3, Query("SELECT * FROM SecurityLocations").Rows.Count)
+        Finally
+            intGPRSModemReset = kept
+            StartService()
+        End Try
     End Sub
 End Class

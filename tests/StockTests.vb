@@ -85,4 +85,36 @@ Public Class StockTests
         Assert.Equal(3, grid.Rows(0)("Qty"))
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub GoodsReceivedClosesOnlyAfterItsIdleTime()
+        Dim kept As Integer = closeFormTimer
+        closeFormTimer = 2000
+        Dim frm As New frmGoodsReceived
+        Try
+            frm.Show()
+            Wait(1200)
+            Assert.Equal({"Product Barcode is Required field"}, Click(frm.btnEnter))
+            Wait(1200)
+            Assert.True(frm.Visible)
+            Wait(2000)
+            Assert.False(frm.Visible)
+        Finally
+            frm.Close()
+            closeFormTimer = kept
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckInShowsTheDatabaseErrorItMeets()
+        SQLCEExecuteSQLStatement("ALTER TABLE Datasend RENAME TO DatasendAway", strConnectionString)
+        Try
+            Dim checkIn As New frmCheckIn
+            Dim shown = Run(Sub() checkIn.Show())
+            checkIn.Close()
+            Assert.Contains(shown, Function(text) text.Contains("Datasend"))
+        Finally
+            SQLCEExecuteSQLStatement("ALTER TABLE DatasendAway RENAME TO Datasend", strConnectionString)
+        End Try
+    End Sub
 End Class
