@@ -66,14 +66,24 @@ Public Module Harness
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
     End Sub
 
-    ''' <summary>Restarts the service on its data file as the change leaves it.</summary>
-    Public Sub ChangeServiceData(ByVal change As Action(Of DataSet))
+    ''' <summary>Runs the work on service data as the change leaves it (Nothing: the service stopped), with no wait for the modem''s reset; then the sample data again.</summary>
+    Public Sub WithServiceData(ByVal change As Action(Of DataSet), ByVal work As Action)
         StopService()
-        Dim data As New DataSet
-        data.ReadXml(ServiceDataFile, XmlReadMode.ReadSchema)
-        change(data)
-        data.WriteXml(ServiceDataFile, XmlWriteMode.WriteSchema)
-        StartService(True)
+        If change IsNot Nothing Then
+            Dim data As New DataSet
+            data.ReadXml(ServiceDataFile, XmlReadMode.ReadSchema)
+            change(data)
+            data.WriteXml(ServiceDataFile, XmlWriteMode.WriteSchema)
+            StartService(True)
+        End If
+        Dim kept As Integer = intGPRSModemReset
+        intGPRSModemReset = 0
+        Try
+            work()
+        Finally
+            intGPRSModemReset = kept
+            StartService()
+        End Try
     End Sub
 
     Public Sub StopService()
@@ -179,16 +189,19 @@ Public Module Harness
             End Sub)
     End Sub
 
-    ''' <summary>Counts each dial-up screen of type T that opens while Run works; at the count stopAt the service starts again.</summary>
-    Public Function CountDials(Of T As Form)(ByVal stopAt As Integer) As HashSet(Of Form)
+    ''' <summary>Counts the dial-up screens of type T that the work opens with the service stopped; at the fourth the service starts again, so that a retry loop without end still ends.</summary>
+    Public Function DialsWithTheServiceDown(Of T As Form)(ByVal work As Action) As Integer
         Dim dials As New HashSet(Of Form)
         Dim watch As Action = Nothing
         watch = Sub() WhenShown(Of T)(Sub(f)
-                                          If dials.Add(f) AndAlso dials.Count = stopAt Then StartService(True)
+                                          If dials.Add(f) AndAlso dials.Count = 4 Then StartService(True)
                                           watch()
                                       End Sub)
-        watch()
-        Return dials
+        WithServiceData(Nothing, Sub()
+                                     watch()
+                                     work()
+                                 End Sub)
+        Return dials.Count
     End Function
 
     ''' <summary>Clicks a control that is no button, such as a grid row made current.</summary>

@@ -156,19 +156,12 @@ Public Class MenuTests
     <Fact>
     Public Sub LogOutWithTheServiceDownGivesUpAfterThreeTries()
         Dim menu = LoggedOnMenu()
-        StopService()
-        Dim kept As Integer = intGPRSModemReset
-        intGPRSModemReset = 0
         Try
-            Dim dials = CountDials(Of frmGPRSConnect)(4)
             LogOnWhenAsked("john", "1111")
-            Click(menu.btnLogOut)
-            Assert.Equal(3, dials.Count)
+            Assert.Equal(3, DialsWithTheServiceDown(Of frmGPRSConnect)(Sub() Click(menu.btnLogOut)))
             Assert.Contains("User Logoff", TimeSheet())
         Finally
             menu.Close()
-            intGPRSModemReset = kept
-            StartService()
         End Try
     End Sub
 End Class

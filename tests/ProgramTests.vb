@@ -33,22 +33,15 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub ADownloadThatFailsSaysSoAndKeepsThePreviousCopy()
-        ChangeServiceData(Sub(data) data.Tables("Operators").Rows(1)("OperatorPassword") = DBNull.Value)
-        Dim kept As Integer = intGPRSModemReset
-        intGPRSModemReset = 0
-        Try
-            Dim frm As New frmDownload
-            frm.Show()
-            frm.chkOperators.Checked = True
-            Click(frm.btnDownloadData)
-            Dim message As String = frm.lblMsg.Text
-            frm.Close()
-            Assert.Equal("Download Failed.", message)
-            Assert.Equal({"john", "mary"}, Query("SELECT Username FROM Operators ORDER BY OperatorID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
-        Finally
-            intGPRSModemReset = kept
-            StartService()
-        End Try
+        Dim frm As New frmDownload
+        frm.Show()
+        frm.chkOperators.Checked = True
+        WithServiceData(Sub(data) data.Tables("Operators").Rows(1)("OperatorPassword") = DBNull.Value,
+                        Sub() Click(frm.btnDownloadData))
+        Dim message As String = frm.lblMsg.Text
+        frm.Close()
+        Assert.Equal("Download Failed.", message)
+        Assert.Equal({"john", "mary"}, Query("SELECT Username FROM Operators ORDER BY OperatorID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
     End Sub
 
     <Fact>

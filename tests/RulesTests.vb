@@ -78,14 +78,13 @@ Public Class RulesTests
             Assert.Equal(2, ExecuteScalar("SELECT COUNT(*) FROM ResolutionCodes"))
 
             ' A row that cannot be read: the test says so and the previous copy stays.
-            ChangeServiceData(Sub(data) data.Tables("ResolutionCodes").Rows(1)("Jobs_ResolutionCodesID") = DBNull.Value)
-            Assert.Empty(Click(frm.btnDownloadData))
+            WithServiceData(Sub(data) data.Tables("ResolutionCodes").Rows(1)("Jobs_ResolutionCodesID") = DBNull.Value,
+                            Sub() Assert.Empty(Click(frm.btnDownloadData)))
             Dim message As String = frm.lblMsg.Text
             frm.Close()
             Assert.Equal("Download Failed.", message)
             Assert.Equal(2, ExecuteScalar("SELECT COUNT(*) FROM ResolutionCodes"))
         Finally
-            StartService()
             UseDatabase(kept)
         End Try
     End Sub

@@ -150,38 +150,24 @@ Public Class SecurityTests
     <Fact>
     Public Sub UpdateWithTheServiceDownGivesUpAfterThreeTries()
         Dim menu = LoggedOnMenu()
-        StopService()
-        Dim kept As Integer = intGPRSModemReset
-        intGPRSModemReset = 0
         Try
-            Dim dials = CountDials(Of frmGPRSConnectSecurity)(4)
-            Click(menu.btnUpdate)
-            Assert.Equal(3, dials.Count)
+            Assert.Equal(3, DialsWithTheServiceDown(Of frmGPRSConnectSecurity)(Sub() Click(menu.btnUpdate)))
             Assert.Contains("User Logon", TimeSheet())
         Finally
             menu.Close()
-            intGPRSModemReset = kept
-            StartService()
         End Try
     End Sub
 
     <Fact>
     Public Sub ADownloadThatFailsSaysSoAndKeepsTheLocations()
-        ChangeServiceData(Sub(data) data.Tables("MachineLocations").Rows(1)("ComponentID") = DBNull.Value)
-        Dim kept As Integer = intGPRSModemReset
-        intGPRSModemReset = 0
-        Try
-            Dim download As New frmDownloadsSecurity
-            download.Show()
-            download.chkLocations.Checked = True
-            Click(download.btnDownloadData)
-            Dim message As String = download.lblMsg.Text
-            download.Close()
-            Assert.Equal("Download Failed.", message)
-            Assert.Equal(3, Query("SELECT * FROM SecurityLocations").Rows.Count)
-        Finally
-            intGPRSModemReset = kept
-            StartService()
-        End Try
+        Dim download As New frmDownloadsSecurity
+        download.Show()
+        download.chkLocations.Checked = True
+        WithServiceData(Sub(data) data.Tables("MachineLocations").Rows(1)("ComponentID") = DBNull.Value,
+                        Sub() Click(download.btnDownloadData))
+        Dim message As String = download.lblMsg.Text
+        download.Close()
+        Assert.Equal("Download Failed.", message)
+        Assert.Equal(3, Query("SELECT * FROM SecurityLocations").Rows.Count)
     End Sub
 End Class
