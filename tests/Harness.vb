@@ -215,6 +215,16 @@ Public Module Harness
         Press(form, Keys.F14)
     End Sub
 
+    ''' <summary>Runs the work while the table cannot be read (renamed away), then puts it back; returns the texts shown.</summary>
+    Public Function WithTableAway(ByVal table As String, ByVal work As Action) As List(Of String)
+        SQLCEExecuteSQLStatement("ALTER TABLE " & table & " RENAME TO " & table & "Away", strConnectionString)
+        Try
+            Return Run(work)
+        Finally
+            SQLCEExecuteSQLStatement("ALTER TABLE " & table & "Away RENAME TO " & table, strConnectionString)
+        End Try
+    End Function
+
     Public Function Query(ByVal sql As String) As DataTable
         Return SQLCEReturnDataSet(sql, "Result").Tables(0)
     End Function

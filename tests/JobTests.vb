@@ -198,13 +198,8 @@ Public Class JobTests
     <Fact>
     Public Sub AJobUploadThatCannotBeBuiltSendsAndDeletesNothing()
         clsJobUpdate.insertProductsUsed("SR7001", Date.Now, "KEEP-1", 1, "")
-        SQLCEExecuteSQLStatement("ALTER TABLE Timelog RENAME TO TimelogAway", strConnectionString)
         Dim sent As Boolean = True
-        Try
-            Run(Sub() sent = New clsJobUpdate().doJobUpdateToPC())
-        Finally
-            SQLCEExecuteSQLStatement("ALTER TABLE TimelogAway RENAME TO Timelog", strConnectionString)
-        End Try
+        WithTableAway("Timelog", Sub() sent = New clsJobUpdate().doJobUpdateToPC())
         Try
             Assert.False(sent)
             Assert.Equal(1, ExecuteScalar("SELECT COUNT(*) FROM ProductsUsed WHERE Serial='KEEP-1'"))

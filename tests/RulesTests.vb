@@ -40,13 +40,8 @@ Public Class RulesTests
     Public Sub AStockQueueThatCannotBeReadIsNeitherSentNorCleared()
         SQLCEExecuteSQLStatement("DELETE FROM Datasend", strConnectionString)
         SQLCEExecuteSQLStatement("INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID) VALUES(5,'',2,'Q-1',1,1)", strConnectionString)
-        SQLCEExecuteSQLStatement("ALTER TABLE Datasend RENAME TO DatasendAway", strConnectionString)
         Dim sent As Boolean = True
-        Try
-            Run(Sub() sent = New clsUpdate().doUpdateToPC())
-        Finally
-            SQLCEExecuteSQLStatement("ALTER TABLE DatasendAway RENAME TO Datasend", strConnectionString)
-        End Try
+        WithTableAway("Datasend", Sub() sent = New clsUpdate().doUpdateToPC())
         Assert.False(sent)
         Assert.Equal(1, ExecuteScalar("SELECT COUNT(*) FROM Datasend WHERE dsSerial='Q-1'"))
         SQLCEExecuteSQLStatement("DELETE FROM Datasend", strConnectionString)

@@ -107,14 +107,9 @@ Public Class StockTests
 
     <Fact>
     Public Sub CheckInShowsTheDatabaseErrorItMeets()
-        SQLCEExecuteSQLStatement("ALTER TABLE Datasend RENAME TO DatasendAway", strConnectionString)
-        Try
-            Dim checkIn As New frmCheckIn
-            Dim shown = Run(Sub() checkIn.Show())
-            checkIn.Close()
-            Assert.Contains(shown, Function(text) text.Contains("Datasend"))
-        Finally
-            SQLCEExecuteSQLStatement("ALTER TABLE DatasendAway RENAME TO Datasend", strConnectionString)
-        End Try
+        Dim checkIn As New frmCheckIn
+        Dim shown = WithTableAway("Datasend", Sub() checkIn.Show())
+        checkIn.Close()
+        Assert.Contains(shown, Function(text) text.Contains("Datasend"))
     End Sub
 End Class
