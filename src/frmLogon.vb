@@ -178,48 +178,48 @@ Public Class frmLogon
 
     Private Sub CallCreateTables()
         Try
-            Dim strAction(14) As String
-            Dim strTypes(14) As String
-            strTypes(0) = "Operators"
-            strTypes(1) = "Locations"
-            strTypes(2) = "ProductTypes"
-            strTypes(3) = "Datasend"
-            strTypes(4) = "Timelog"
-            strTypes(5) = "ProductsUsed"
-            strTypes(6) = "ResolutionCodes"
-            strTypes(7) = "ProblemCodes"
-            strTypes(8) = "Jobs"
-            strTypes(9) = "Regions"
-            strTypes(10) = "OperatorTimeSheet"
-            strTypes(11) = "SecurityTimeSheet"
-            strTypes(12) = "SecurityLocations"
-            strTypes(13) = "SecurityDatasend"
+            Dim strTableSchemas(14) As String
+            Dim strTableNames(14) As String
+            strTableNames(0) = "Operators"
+            strTableNames(1) = "Locations"
+            strTableNames(2) = "ProductTypes"
+            strTableNames(3) = "Datasend"
+            strTableNames(4) = "Timelog"
+            strTableNames(5) = "ProductsUsed"
+            strTableNames(6) = "ResolutionCodes"
+            strTableNames(7) = "ProblemCodes"
+            strTableNames(8) = "Jobs"
+            strTableNames(9) = "Regions"
+            strTableNames(10) = "OperatorTimeSheet"
+            strTableNames(11) = "SecurityTimeSheet"
+            strTableNames(12) = "SecurityLocations"
+            strTableNames(13) = "SecurityDatasend"
 
-            strTypes(14) = "Inventory"
+            strTableNames(14) = "Inventory"
 
-            strAction(0) = " (OperatorID INTEGER, Username NVARCHAR(20), Password NVARCHAR(20))"
-            strAction(1) = " (LocationID INTEGER, LocationType INTEGER, LocationName NVARCHAR(50))"
-            strAction(2) = " (ProductTypeID INTEGER, ProductTypeCode NVARCHAR(50), ProductTypeIsTraceable INTEGER)"
+            strTableSchemas(0) = " (OperatorID INTEGER, Username NVARCHAR(20), Password NVARCHAR(20))"
+            strTableSchemas(1) = " (LocationID INTEGER, LocationType INTEGER, LocationName NVARCHAR(50))"
+            strTableSchemas(2) = " (ProductTypeID INTEGER, ProductTypeCode NVARCHAR(50), ProductTypeIsTraceable INTEGER)"
 
-            strAction(3) = " (dsID INT IDENTITY(1,1) PRIMARY KEY, dsActionID INTEGER, dsProductCode NVARCHAR(50), dsLocationID " & _
+            strTableSchemas(3) = " (dsID INT IDENTITY(1,1) PRIMARY KEY, dsActionID INTEGER, dsProductCode NVARCHAR(50), dsLocationID " & _
                 "INTEGER, dsSerial NVARCHAR(50), dsQuantity INTEGER, dsOperatorID INTEGER, dsDescription NVARCHAR(50))"
-            strAction(4) = " (ServiceNumber NVARCHAR(50),DateTimeStamp DATETIME,Status NVARCHAR(50),ResolutionCodeID INTEGER, " & _
+            strTableSchemas(4) = " (ServiceNumber NVARCHAR(50),DateTimeStamp DATETIME,Status NVARCHAR(50),ResolutionCodeID INTEGER, " & _
                 "Comments NVARCHAR(500),Notes NVARCHAR(500))"
-            strAction(5) = " (ServiceNumber NVARCHAR(50),DateTimeStamp DATETIME,Serial NVARCHAR(50),Quantity INTEGER,Notes NVARCHAR(500))"
-            strAction(6) = " (ResolutionCodeID INTEGER,ResolutionCode NVARCHAR(50),ResolutionCodeDescription  NVARCHAR(50) )"
-            strAction(7) = " (ProblemCodeID INTEGER,ProblemCode NVARCHAR(50),ProblemCodeDescription  NVARCHAR(50) )"
-            strAction(8) = "(ServiceNumber NVARCHAR(50),DateTimeStamp DATETIME,JobLocationID INTEGER,JobLocationDescription " & _
+            strTableSchemas(5) = " (ServiceNumber NVARCHAR(50),DateTimeStamp DATETIME,Serial NVARCHAR(50),Quantity INTEGER,Notes NVARCHAR(500))"
+            strTableSchemas(6) = " (ResolutionCodeID INTEGER,ResolutionCode NVARCHAR(50),ResolutionCodeDescription  NVARCHAR(50) )"
+            strTableSchemas(7) = " (ProblemCodeID INTEGER,ProblemCode NVARCHAR(50),ProblemCodeDescription  NVARCHAR(50) )"
+            strTableSchemas(8) = "(ServiceNumber NVARCHAR(50),DateTimeStamp DATETIME,JobLocationID INTEGER,JobLocationDescription " & _
                 "NVARCHAR(100),ProblemCode NVARCHAR(50),ProblemCodeDescription NVARCHAR(100),Comments NVARCHAR(2000),PriorityID " & _
                 "INTEGER,OnHold INTEGER,Pending INTEGER,Complete INTEGER,IsActive INTEGER)"
-            strAction(9) = " (RegionID INTEGER,RegionName NVARCHAR(50))"
-            strAction(10) = " (OperatorID INTEGER,Action NVARCHAR(50),DateTimeStamp DATETIME,Notes NVARCHAR(500))"
-            strAction(11) = " (OperatorID INTEGER,Action NVARCHAR(50),DateTimeStamp DATETIME,Notes NVARCHAR(500))"
-            strAction(12) = " (LocationID INTEGER, LocationName NVARCHAR(50), LocationBarcode NVARCHAR(50), LocationDescription NVARCHAR(500))"
-            strAction(13) = " (dsDateTimeStamp DATETIME, dsLocationBarcode NVARCHAR(50), dsOperatorID INTEGER, dsNotes NVARCHAR(500))"
+            strTableSchemas(9) = " (RegionID INTEGER,RegionName NVARCHAR(50))"
+            strTableSchemas(10) = " (OperatorID INTEGER,Action NVARCHAR(50),DateTimeStamp DATETIME,Notes NVARCHAR(500))"
+            strTableSchemas(11) = " (OperatorID INTEGER,Action NVARCHAR(50),DateTimeStamp DATETIME,Notes NVARCHAR(500))"
+            strTableSchemas(12) = " (LocationID INTEGER, LocationName NVARCHAR(50), LocationBarcode NVARCHAR(50), LocationDescription NVARCHAR(500))"
+            strTableSchemas(13) = " (dsDateTimeStamp DATETIME, dsLocationBarcode NVARCHAR(50), dsOperatorID INTEGER, dsNotes NVARCHAR(500))"
 
-            strAction(14) = " (dsInventoryBarcode NVARCHAR(50), dsInventoryDescription NVARCHAR(50), dsLocationID INTEGER, dsInventoryQuantity INTEGER)"
+            strTableSchemas(14) = " (dsInventoryBarcode NVARCHAR(50), dsInventoryDescription NVARCHAR(50), dsLocationID INTEGER, dsInventoryQuantity INTEGER)"
 
-            CreateTables(strTypes, strAction)
+            CreateTables(strTableNames, strTableSchemas)
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try
