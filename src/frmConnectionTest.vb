@@ -1,5 +1,5 @@
 Public Class frmConnectionTest
-    Private Sub frmDownload_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmConnectionTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             FillLocation()
             cbLocations.SelectedValue = CheckCurrentLocationID()

@@ -29,7 +29,7 @@ Public Class frmGPRSConnectSecurity
 
     End Sub
 
-    Private Sub frmGPRSConnect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmGPRSConnectSecurity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Drops every open link before dialing, then pauses five seconds; DoEvents lets the form
         ' paint before the UI thread blocks.
         Hangup()
@@ -125,7 +125,7 @@ Public Class frmGPRSConnectSecurity
 
     End Sub
 
-    Private Sub frmGPRSConnect_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmGPRSConnectSecurity_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Timer1.Enabled = False
         Timer1.Dispose()
     End Sub

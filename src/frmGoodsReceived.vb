@@ -128,7 +128,7 @@ Public Class frmGoodsReceived
 
 #Region "DataGrid Click"
 
-    Private Sub dgScanBarcode_Click1(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgScanBarcode.Click
+    Private Sub dgScanBarcode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgScanBarcode.Click
         Try
             ResetCloseFormTimer(Timer1)
 

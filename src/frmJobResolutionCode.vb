@@ -1,7 +1,7 @@
 Public Class frmJobResolutionCode
     Private intIndex As Integer
 
-    Private Sub frmJobDisplayGrid_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmJobResolutionCode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             PopulateDG()
             intIndex = -1
@@ -12,7 +12,7 @@ Public Class frmJobResolutionCode
         End Try
     End Sub
 
-    Private Sub frmJobDisplayGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmJobResolutionCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Key code 13 is Enter. KeyPreview is on, so Enter reaches here even while the grid or
             ' the text box has focus.

@@ -1,7 +1,7 @@
 Imports System.IO
 
 Public Class frmLogonSecurity
-    Private Sub frmLogon_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLogonSecurity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             'Display Assembly Information
             lblVersion.Text = AssemblyInfo()
@@ -23,7 +23,7 @@ Public Class frmLogonSecurity
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
-    Private Sub frmLogon_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmLogonSecurity_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
             Me.InputPanel1.Enabled = False
         Catch ex As Exception
@@ -32,7 +32,7 @@ Public Class frmLogonSecurity
         End Try
     End Sub
 
-    Private Sub frmLogon_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmLogonSecurity_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 btnEnter_Click(Me, e)

@@ -7,7 +7,7 @@ Public Class frmMainMenuSecurity
 
     Private intLocID As Integer
 
-    Private Sub frmMainMenu_Load(ByVal sender As Object, _
+    Private Sub frmMainMenuSecurity_Load(ByVal sender As Object, _
    ByVal e As System.EventArgs) Handles Me.Load
         Try
             ' When a session is already authenticated, the logon dialog is skipped, and the

@@ -1,6 +1,6 @@
 Public Class frmTimeOutSecurity
 
-    Private Sub frmTimeOut_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTimeOutSecurity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Label1.Text = "TimeOut Mode : " & getOperator(intOperatorID)
         Catch ex As Exception
