@@ -117,11 +117,11 @@ Public Class frmDownloadsSecurity
             For Each dr As DataRow In ds.Tables("Locations").Rows
                 'get the value
                 intLocationID = CType(dr("ComponentID"), Integer)
-                Dim objComponentTypeName As String = CleanInput((CType(dr("ComponentTypeName"), String)))
-                Dim objHansenID As String = CleanInput((CType(dr("HansenId"), String)))
-                Dim objMachineBarcode As String = CleanInput((CType(dr("MachineBarcode"), String)))
+                Dim objComponentTypeName As String = CleanInput(CType(dr("ComponentTypeName"), String))
+                Dim objHansenID As String = CleanInput(CType(dr("HansenId"), String))
+                Dim objMachineBarcode As String = CleanInput(CType(dr("MachineBarcode"), String))
 
-                Dim strMachineDescription As String = CleanInput((CType(dr("Description"), String)))
+                Dim strMachineDescription As String = CleanInput(CType(dr("Description"), String))
                 If (strMachineDescription.Length > 50) Then
                     strMachineDescription = strMachineDescription.Substring(0, 50)
                 End If

@@ -439,7 +439,7 @@ Public Class frmGoodsReceived
                     txtQty.Enabled = False
                     ' Traceable items are one per serial, so the quantity is fixed at 1 and
                     ' locked.
-                    txtQty.Text = CStr(1)
+                    txtQty.Text = "1"
 
                 ElseIf CInt(strTraceable) = 0 Then
                     txtCode.Text = strData

@@ -65,7 +65,7 @@ Public Class frmJobProcess
             blNumeric = False
 
             ' Each semicolon-separated entry must equal the code exactly, including case.
-            strarray = CType(strNumericResolutionCodes.Split(";"c), String())
+            strarray = strNumericResolutionCodes.Split(";"c)
             For Each strcode In strarray
                 If strResolutionCode = strcode Then
                     blNumeric = True

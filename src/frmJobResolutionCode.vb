@@ -14,9 +14,8 @@ Public Class frmJobResolutionCode
 
     Private Sub frmJobResolutionCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
-            ' Key code 13 is Enter. KeyPreview is on, so Enter reaches here even while the grid or
-            ' the text box has focus.
-            If e.KeyCode = 13 Then
+            ' KeyPreview is on, so Enter reaches here even while the grid or the text box has focus.
+            If e.KeyCode = Keys.Enter Then
                 btnDone_Click(Me, e)
             End If
         Catch ex As Exception

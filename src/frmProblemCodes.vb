@@ -31,7 +31,7 @@ Public Class frmProblemCodes
 
     Private Sub dgCodes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgCodes.Click
         Try
-            intIndex = CInt(dgCodes.CurrentRowIndex)
+            intIndex = dgCodes.CurrentRowIndex
             ' -1 means there is no current row, as with an empty table, and the stored code and
             ' description keep their earlier values.
             If intIndex = -1 Then Exit Sub

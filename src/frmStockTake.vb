@@ -167,8 +167,8 @@ Public Class frmStockTake
             If intIndex = -1 Then Throw New Exception("Select A Row To Delete")
 
             Dim result As DialogResult
-            result = MessageBox.Show("Confirm delete " & Chr(13) & Chr(10) & _
-                                    "Serial : " & strSerial & Chr(13) & Chr(10) & _
+            result = MessageBox.Show("Confirm delete " & vbCrLf & _
+                                    "Serial : " & strSerial & vbCrLf & _
                                     "Qty : " & intQty, "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
 
 

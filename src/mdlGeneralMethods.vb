@@ -42,20 +42,6 @@ Module mdlGeneralMethods
                 .Version _
                 .Minor
 
-            Dim versionBuildNumber As Integer = _
-            System.Reflection.Assembly _
-                .GetExecutingAssembly() _
-                .GetName() _
-                .Version _
-                .Build
-
-            Dim versionMerge As Integer = _
-            System.Reflection.Assembly _
-                .GetExecutingAssembly() _
-                .GetName() _
-                .Version _
-                .Revision
-
             Return strAssemblyTitle & " Ver : " & versionMajor & "." & versionMinor
         Catch ex As Exception
             Throw New Exception("Assembly Info Error : " & ex.Message)
