@@ -28,7 +28,7 @@ Public Class frmGoodsReceived
     ''' Set by CheckValidForm just before each insert and stored as dsDescription. It is "N/A" when
     ''' no receipt number was entered.
     ''' </summary>
-    Private num As String = ""
+    Private strReceivalNumber As String = ""
     ''' <summary>
     ''' The listing, the duplicate check and every insert filter on this value. Changing it hides
     ''' rows already stored under the old value.
@@ -148,11 +148,11 @@ Public Class frmGoodsReceived
             txtSerial.Text = strSerial
             txtQty.Text = intQty.ToString
 
-            Dim strOpID As String
+            Dim strSQLTraceable As String
             Dim strTraceable As Object
 
-            strOpID = "SELECT ProductTypeIsTraceable FROM ProductTypes WHERE ProductTypeCode='" & strCode.Replace("'", "''") & "'"
-            strTraceable = SqlCommandReturnObject(strOpID)
+            strSQLTraceable = "SELECT ProductTypeIsTraceable FROM ProductTypes WHERE ProductTypeCode='" & strCode.Replace("'", "''") & "'"
+            strTraceable = SqlCommandReturnObject(strSQLTraceable)
 
             ' Only untraceable rows let the quantity be edited. Traceable rows are one item per
             ' serial.
@@ -224,8 +224,8 @@ Public Class frmGoodsReceived
                 ' "2.5", which CInt rounds to 2.
                 Dim intQty As Integer = CInt(txtQty.Text)
 
-                Dim strOpID As String = "SELECT ProductTypeIsTraceable FROM ProductTypes WHERE ProductTypeCode='" & strCode.Replace("'", "''") & "'"
-                Dim strTraceable As Object = SqlCommandReturnObject(strOpID)
+                Dim strSQLTraceable As String = "SELECT ProductTypeIsTraceable FROM ProductTypes WHERE ProductTypeCode='" & strCode.Replace("'", "''") & "'"
+                Dim strTraceable As Object = SqlCommandReturnObject(strSQLTraceable)
 
                 ' Duplicates are matched by serial alone within this action. For untraceable items
                 ' the serial holds the product code, so this finds the existing line for that
@@ -234,7 +234,7 @@ Public Class frmGoodsReceived
                 Dim dsID As Object = SqlCommandReturnObject(strSQLExists)
 
                 If dsID Is Nothing Then
-                    Dim strSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",'" & strCode.Replace("'", "''") & "'," & intLocation & ",'" & strSerial.Replace("'", "''") & "'," & intQty & "," & intOpID & ",'" & num.Replace("'", "''") & "')"
+                    Dim strSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",'" & strCode.Replace("'", "''") & "'," & intLocation & ",'" & strSerial.Replace("'", "''") & "'," & intQty & "," & intOpID & ",'" & strReceivalNumber.Replace("'", "''") & "')"
                     SQLCEExecuteSQLStatement(strSQL, strConnectionString)
 
                     ' Traceable items keep the code and quantity so that serials can be scanned
@@ -258,7 +258,7 @@ Public Class frmGoodsReceived
                             Dim strSQLDelete As String = "DELETE FROM Datasend WHERE dsID=" & dsID
                             SQLCEExecuteSQLStatement(strSQLDelete, strConnectionString)
 
-                            Dim strSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",'" & strCode.Replace("'", "''") & "'," & intLocation & ",'" & strSerial.Replace("'", "''") & "'," & intQty & "," & intOpID & ",'" & num.Replace("'", "''") & "')"
+                            Dim strSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",'" & strCode.Replace("'", "''") & "'," & intLocation & ",'" & strSerial.Replace("'", "''") & "'," & intQty & "," & intOpID & ",'" & strReceivalNumber.Replace("'", "''") & "')"
                             SQLCEExecuteSQLStatement(strSQL, strConnectionString)
                         End If
 
@@ -283,7 +283,7 @@ Public Class frmGoodsReceived
                             ' row with quantity 8.
                             intQty += dsQTY
 
-                            Dim strSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",'" & strCode.Replace("'", "''") & "'," & intLocation & ",'" & strSerial.Replace("'", "''") & "'," & intQty & "," & intOpID & ",'" & num.Replace("'", "''") & "')"
+                            Dim strSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",'" & strCode.Replace("'", "''") & "'," & intLocation & ",'" & strSerial.Replace("'", "''") & "'," & intQty & "," & intOpID & ",'" & strReceivalNumber.Replace("'", "''") & "')"
                             SQLCEExecuteSQLStatement(strSQL, strConnectionString)
                         End If
 
@@ -418,8 +418,8 @@ Public Class frmGoodsReceived
 
             ElseIf txtCode.Focused Then
 
-                Dim strOpID As String = "SELECT ProductTypeIsTraceable FROM ProductTypes WHERE ProductTypeCode='" & strData.Replace("'", "''") & "'"
-                Dim strTraceable As Object = SqlCommandReturnObject(strOpID)
+                Dim strSQLTraceable As String = "SELECT ProductTypeIsTraceable FROM ProductTypes WHERE ProductTypeCode='" & strData.Replace("'", "''") & "'"
+                Dim strTraceable As Object = SqlCommandReturnObject(strSQLTraceable)
 
                 ' Nothing means the code is not in ProductTypes. The entry is reset before the
                 ' message is shown.
@@ -473,9 +473,9 @@ Public Class frmGoodsReceived
         Try
             ' The receipt number is optional. Its placeholder or an empty box both become "N/A".
             If txtReceivalNumber.Text = "<Receival Number>" Or txtReceivalNumber.Text = "" Then
-                num = "N/A"
+                strReceivalNumber = "N/A"
             Else
-                num = txtReceivalNumber.Text
+                strReceivalNumber = txtReceivalNumber.Text
             End If
 
             If txtCode.Text = "<Product Code>" Or txtCode.Text = "" Then

@@ -44,8 +44,8 @@ Public Class frmMainMenuSecurity
 
     Private Sub btnSecurity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSecurity.Click
         Try
-            Dim objfrmNewStockTakeSelection As New frmSecurityCheck
-            objfrmNewStockTakeSelection.ShowDialog()
+            Dim objFrmSecurityCheck As New frmSecurityCheck
+            objFrmSecurityCheck.ShowDialog()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -56,11 +56,11 @@ Public Class frmMainMenuSecurity
     Private Sub btnTimeOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTimeOut.Click
         Try
             'Record the time out details
-            Dim strSelect As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeOut', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
+            Dim strInsert As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User TimeOut', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
 
             ' The row is written before the time-out dialog opens, so the time-out is recorded
             ' even if the dialog fails.
-            SQLCEExecuteSQLStatement(strSelect, strConnectionString)
+            SQLCEExecuteSQLStatement(strInsert, strConnectionString)
 
             Dim frm As frmTimeOutSecurity = New frmTimeOutSecurity
             frm.ShowDialog()
@@ -106,8 +106,8 @@ Public Class frmMainMenuSecurity
                         ' throwing. On failure they stay in the table for the next pass.
                         ws.ReceiveTimeSheet(ds)
                         'Delete all TimeSheet entries because they have just been synched
-                        Dim strSelect As String = "DELETE FROM SecurityTimeSheet"
-                        SQLCEExecuteSQLStatement(strSelect, strConnectionString)
+                        Dim strDelete As String = "DELETE FROM SecurityTimeSheet"
+                        SQLCEExecuteSQLStatement(strDelete, strConnectionString)
                     Catch ex As Exception
                         blnSuccess = False
 
@@ -131,8 +131,8 @@ Public Class frmMainMenuSecurity
                     Try
                         ws.ReceiveSecurityDataset(ds)
                         'Delete all Datasend entries because they have just been synched
-                        Dim strSelect As String = "DELETE FROM SecurityDatasend"
-                        SQLCEExecuteSQLStatement(strSelect, strConnectionString)
+                        Dim strDelete As String = "DELETE FROM SecurityDatasend"
+                        SQLCEExecuteSQLStatement(strDelete, strConnectionString)
 
                     Catch ex As Exception
                         blnSuccess = False
@@ -191,11 +191,11 @@ Public Class frmMainMenuSecurity
 
         Try
             'Record the log out details
-            Dim strSelect As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User Logoff', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
+            Dim strInsert As String = "INSERT INTO SecurityTimeSheet(OperatorID, Action, DateTimeStamp, Notes) VALUES (" & intOperatorID & ",'User Logoff', CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'')"
 
             ' The log-off row is inserted before the upload loop, so it is sent along with the
             ' other timesheet rows.
-            SQLCEExecuteSQLStatement(strSelect, strConnectionString)
+            SQLCEExecuteSQLStatement(strInsert, strConnectionString)
 
             Cursor.Current = Cursors.WaitCursor
             Dim blnSuccess As Boolean = False
