@@ -71,7 +71,7 @@ Public Class clsJobUpdate
                 ' The upload could not be built, so nothing is sent and nothing local is deleted.
                 Return False
             Else
-                Dim dstemp = ws.ReceiveJob(ds, intRegionID)
+                Dim dsReply = ws.ReceiveJob(ds, intRegionID)
                 ' Inactive jobs, products and time logs are removed only after the service has
                 ' accepted the upload, so they are not lost if the call fails.
                 deleteInactiveJobs() ' Remove all jobs that have been deleted or completed.
@@ -85,7 +85,7 @@ Public Class clsJobUpdate
                 Dim strDeleteQuery As String
                 ' The reply must contain both a "JobsDeleted" and a "JobsNew" table. If either is
                 ' missing, the exception returns False after the deletes above have already run.
-                For Each dr In dstemp.Tables("JobsDeleted").Rows
+                For Each dr In dsReply.Tables("JobsDeleted").Rows
                     Dim strDeletedServiceNumber As String
                     strDeletedServiceNumber = dr("ServiceNumber")
                     ' Single quotes are doubled so a service number containing ' stays inside the
@@ -106,7 +106,7 @@ Public Class clsJobUpdate
                 Dim intPending As Integer
                 Dim IsActive As Integer
                 Dim intOnHold As Integer
-                For Each drN In dstemp.Tables("JobsNew").Rows
+                For Each drN In dsReply.Tables("JobsNew").Rows
                     strServiceNumber = drN("JobServiceNumber")
                     DateTimeStamp = drN("JobAddedDateTime")
                     intLocationID = drN("JobLocationID")

@@ -231,8 +231,8 @@ Public Class frmCheckOut
 
                 ' The product code is stored empty. The description is escaped the same way as the
                 ' serial.
-                Dim stSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",''," & intLocation & ",'" & strScan & "'," & intQty & "," & intOpID & ",'" & Replace(strCheckOutDescription, "'", "''") & "')"
-                SQLCEExecuteSQLStatement(stSQL, mdlSubMain.strConnectionString)
+                Dim strInsertSQL As String = "INSERT INTO Datasend (dsActionID,dsProductCode,dsLocationID,dsSerial,dsQuantity,dsOperatorID,dsDescription) VALUES(" & intActionID & ",''," & intLocation & ",'" & strScan & "'," & intQty & "," & intOpID & ",'" & Replace(strCheckOutDescription, "'", "''") & "')"
+                SQLCEExecuteSQLStatement(strInsertSQL, mdlSubMain.strConnectionString)
 
             End If
 

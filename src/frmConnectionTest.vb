@@ -11,7 +11,7 @@ Public Class frmConnectionTest
         Application.Exit()
     End Sub
     Private Sub btnDownloadData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadData.Click
-        Dim RetryFlag As Boolean = False
+        Dim DoneFlag As Boolean = False
         Dim FailedFlag As Boolean = False
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -19,8 +19,8 @@ Public Class frmConnectionTest
             Application.DoEvents()
             UpdateProgressBar(0, "", Color.Black)
             Dim count As Integer = 1
-            RetryFlag = False
-            While (RetryFlag = False) And (count <= 3)
+            DoneFlag = False
+            While (DoneFlag = False) And (count <= 3)
                 If chkOperators.Checked = True Then
                     If count = 1 Then
                         UpdateProgressBar(10, "Downloading Operators...", Color.Black)
@@ -28,21 +28,21 @@ Public Class frmConnectionTest
                     If DownloadOperators() = True Then
                         UpdateProgressBar(20, "Operators Downloaded...", Color.Black)
                         Application.DoEvents()
-                        RetryFlag = True
+                        DoneFlag = True
                     Else
                         count = count + 1
-                        RetryFlag = False
+                        DoneFlag = False
                         ConnectGPRS()
                     End If
                 Else
-                    RetryFlag = True
+                    DoneFlag = True
                 End If
             End While
-            ' RetryFlag is still False only when all three attempts failed.
-            If Not RetryFlag Then FailedFlag = True
+            ' DoneFlag is still False only when all three attempts failed.
+            If Not DoneFlag Then FailedFlag = True
             count = 1
-            RetryFlag = False
-            While (RetryFlag = False) And (count <= 3)
+            DoneFlag = False
+            While (DoneFlag = False) And (count <= 3)
                 If chkLocations.Checked = True Then
                     If count = 1 Then
                         UpdateProgressBar(30, "Downloading Locations...", Color.Black)
@@ -50,20 +50,20 @@ Public Class frmConnectionTest
                     If DownloadLocations() = True Then
                         UpdateProgressBar(40, "Locations Downloaded...", Color.Black)
                         Application.DoEvents()
-                        RetryFlag = True
+                        DoneFlag = True
                     Else
                         count = count + 1
-                        RetryFlag = False
+                        DoneFlag = False
                         ConnectGPRS()
                     End If
                 Else
-                    RetryFlag = True
+                    DoneFlag = True
                 End If
             End While
-            If Not RetryFlag Then FailedFlag = True
+            If Not DoneFlag Then FailedFlag = True
             count = 1
-            RetryFlag = False
-            While (RetryFlag = False) And (count <= 3)
+            DoneFlag = False
+            While (DoneFlag = False) And (count <= 3)
                 If chkTypes.Checked = True Then
                     If count = 1 Then
                         UpdateProgressBar(50, "Downloading Product Types...", Color.Black)
@@ -71,20 +71,20 @@ Public Class frmConnectionTest
                     If DownloadProductTypes() = True Then
                         UpdateProgressBar(60, "Product Types Downloaded...", Color.Black)
                         Application.DoEvents()
-                        RetryFlag = True
+                        DoneFlag = True
                     Else
                         count = count + 1
-                        RetryFlag = False
+                        DoneFlag = False
                         ConnectGPRS()
                     End If
                 Else
-                    RetryFlag = True
+                    DoneFlag = True
                 End If
             End While
-            If Not RetryFlag Then FailedFlag = True
+            If Not DoneFlag Then FailedFlag = True
             count = 1
-            RetryFlag = False
-            While (RetryFlag = False) And (count <= 3)
+            DoneFlag = False
+            While (DoneFlag = False) And (count <= 3)
                 If cbRegions.Checked = True Then
                     If count = 1 Then
                         UpdateProgressBar(70, "Downloading Regions...", Color.Black)
@@ -92,20 +92,20 @@ Public Class frmConnectionTest
                     If DownloadRegions() = True Then
                         UpdateProgressBar(80, "Regions Downloaded...", Color.Black)
                         Application.DoEvents()
-                        RetryFlag = True
+                        DoneFlag = True
                     Else
                         count = count + 1
-                        RetryFlag = False
+                        DoneFlag = False
                         ConnectGPRS()
                     End If
                 Else
-                    RetryFlag = True
+                    DoneFlag = True
                 End If
             End While
-            If Not RetryFlag Then FailedFlag = True
+            If Not DoneFlag Then FailedFlag = True
             count = 1
-            RetryFlag = False
-            While (RetryFlag = False) And (count <= 3)
+            DoneFlag = False
+            While (DoneFlag = False) And (count <= 3)
                 If chkCodes.Checked = True Then
                     If count = 1 Then
                         UpdateProgressBar(85, "Downloading Problem Codes...", Color.Black)
@@ -113,20 +113,20 @@ Public Class frmConnectionTest
                     If DownloadProblemCodes() = True Then
                         UpdateProgressBar(90, "Problem Codes Downloaded...", Color.Black)
                         Application.DoEvents()
-                        RetryFlag = True
+                        DoneFlag = True
                     Else
                         count = count + 1
-                        RetryFlag = False
+                        DoneFlag = False
                         ConnectGPRS()
                     End If
                 Else
-                    RetryFlag = True
+                    DoneFlag = True
                 End If
             End While
-            If Not RetryFlag Then FailedFlag = True
+            If Not DoneFlag Then FailedFlag = True
             count = 1
-            RetryFlag = False
-            While (RetryFlag = False) And (count <= 3)
+            DoneFlag = False
+            While (DoneFlag = False) And (count <= 3)
                 If chkCodes.Checked = True Then
                     If count = 1 Then
                         UpdateProgressBar(95, "Downloading Resolution Codes...", Color.Black)
@@ -134,17 +134,17 @@ Public Class frmConnectionTest
                     If DownloadResolutionCodes() = True Then
                         UpdateProgressBar(100, "Resolution Codes Downloaded...", Color.Black)
                         Application.DoEvents()
-                        RetryFlag = True
+                        DoneFlag = True
                     Else
                         count = count + 1
-                        RetryFlag = False
+                        DoneFlag = False
                         ConnectGPRS()
                     End If
                 Else
-                    RetryFlag = True
+                    DoneFlag = True
                 End If
             End While
-            If Not RetryFlag Then FailedFlag = True
+            If Not DoneFlag Then FailedFlag = True
             If FailedFlag Then
                 UpdateProgressBar(100, "Download Failed.", Color.Red)
             Else

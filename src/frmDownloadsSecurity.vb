@@ -117,9 +117,9 @@ Public Class frmDownloadsSecurity
             For Each dr As DataRow In ds.Tables("Locations").Rows
                 'get the value
                 intLocationID = CType(dr("ComponentID"), Integer)
-                Dim objComponentTypeName As String = CleanInput(CType(dr("ComponentTypeName"), String))
-                Dim objHansenID As String = CleanInput(CType(dr("HansenId"), String))
-                Dim objMachineBarcode As String = CleanInput(CType(dr("MachineBarcode"), String))
+                Dim strComponentTypeName As String = CleanInput(CType(dr("ComponentTypeName"), String))
+                Dim strHansenID As String = CleanInput(CType(dr("HansenId"), String))
+                Dim strMachineBarcode As String = CleanInput(CType(dr("MachineBarcode"), String))
 
                 Dim strMachineDescription As String = CleanInput(CType(dr("Description"), String))
                 If (strMachineDescription.Length > 50) Then
@@ -127,7 +127,7 @@ Public Class frmDownloadsSecurity
                 End If
 
                 'build insert statement
-                Dim strSQLStatement As String = "INSERT INTO SecurityLocations (LocationID,LocationName,LocationBarcode,LocationDescription) VALUES(" & intLocationID & ",'" & objHansenID & "','" & objMachineBarcode & "','" & strMachineDescription & "')"
+                Dim strSQLStatement As String = "INSERT INTO SecurityLocations (LocationID,LocationName,LocationBarcode,LocationDescription) VALUES(" & intLocationID & ",'" & strHansenID & "','" & strMachineBarcode & "','" & strMachineDescription & "')"
                 strInserts.Add(strSQLStatement)
             Next
             'clear the current locations, then insert the new ones

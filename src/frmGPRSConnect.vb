@@ -94,8 +94,8 @@ Public Class frmGPRSConnect
         Application.DoEvents()
         Thread.Sleep(5000)
 
-        Dim x As DialogResult = MessageBox.Show("Connect Again ?", "Connection Timed Out", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
-        If x = DialogResult.No Then
+        Dim result As DialogResult = MessageBox.Show("Connect Again ?", "Connection Timed Out", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+        If result = DialogResult.No Then
             ' No tells the caller the user gave up.
             Me.DialogResult = DialogResult.No
             Me.Close()

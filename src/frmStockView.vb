@@ -71,7 +71,7 @@ Public Class frmStockView
         Dim strCode, strDesc, strSQL, strTable As String
         Dim intStock, intLocationID As Integer
         Dim blnSuccess As Boolean = False
-        Dim intTentative As Integer
+        Dim intAttempt As Integer
         Dim strReturn As String = ""
         Try
             ResetCloseFormTimer(Timer1)
@@ -83,9 +83,9 @@ Public Class frmStockView
             lblLocation.Text = "Please wait downloading..."
             Application.DoEvents()
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            ' intTentative starts at 0 and the loop runs while it is 3 or less, so there are at
+            ' intAttempt starts at 0 and the loop runs while it is 3 or less, so there are at
             ' most four attempts (0, 1, 2, 3).
-            While blnSuccess = False And intTentative <= 3
+            While blnSuccess = False And intAttempt <= 3
                 WriteLog("downloading invnetory")
                 If DownloadInventory(ds) Then
                     Application.DoEvents()
@@ -93,7 +93,7 @@ Public Class frmStockView
                     WriteLog("downloading inventory - successful")
                     Exit While
                 Else
-                    intTentative += 1
+                    intAttempt += 1
                     blnSuccess = False
                     ConnectGPRS()
                 End If
