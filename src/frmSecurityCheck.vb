@@ -55,8 +55,8 @@ Public Class frmSecurityCheck
     End Sub
 
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
-        Dim _Sql As String
-        Dim record As String
+        Dim strSQL As String
+        Dim strLocBarcode As String
 
         Try
             ' "<Location>" is the placeholder that DefaultControls sets, so it counts as empty;
@@ -64,18 +64,18 @@ Public Class frmSecurityCheck
             If txtLocBarcode.Text = "" Or txtLocBarcode.Text = "<Location>" Then Exit Sub
 
             'Trim whitespaces
-            record = txtLocBarcode.Text.Trim
+            strLocBarcode = txtLocBarcode.Text.Trim
             ' Deleting any earlier row for this barcode first keeps one check per location, so a
             ' rescan replaces the older time stamp instead of adding a row.
-            _Sql = "DELETE FROM SecurityDatasend WHERE dsLocationBarcode='" & Replace(record, "'", "''") & "'"
-            SQLCEExecuteSQLStatement(_Sql, strConnectionString)
+            strSQL = "DELETE FROM SecurityDatasend WHERE dsLocationBarcode='" & Replace(strLocBarcode, "'", "''") & "'"
+            SQLCEExecuteSQLStatement(strSQL, strConnectionString)
 
             ' The time is sent as text on the 24-hour clock; for example, 14:05:09 is written as
             ' "14:05:09" whatever the device culture's AM/PM designators are.
-            _Sql = "INSERT INTO SecurityDatasend(dsDateTimeStamp,dsLocationBarcode,dsOperatorID,dsNotes,dsStaff) " & _
+            strSQL = "INSERT INTO SecurityDatasend(dsDateTimeStamp,dsLocationBarcode,dsOperatorID,dsNotes,dsStaff) " & _
                     "VALUES (CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102),'" & _
                     Replace(txtLocBarcode.Text.Trim, "'", "''") & "'," & intOperatorID & ",'','" & Replace(strUserLogonName, "'", "''") & "')"
-            SQLCEExecuteSQLStatement(_Sql, strConnectionString)
+            SQLCEExecuteSQLStatement(strSQL, strConnectionString)
 
             'Repopulate dgSecurity datagrid
             Call PopulateDG()
@@ -91,9 +91,9 @@ Public Class frmSecurityCheck
     End Sub
 
     Private Sub dgSecurity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgSecurity.Click
-        Dim strSQL1 As String
+        Dim strSQL As String
         Dim dsLoc As DataSet
-        Dim record As String
+        Dim strLocBarcode As String
 
         Try
             intIndex = dgSecurity.CurrentRowIndex
@@ -101,13 +101,13 @@ Public Class frmSecurityCheck
 
             ' Column 1 is dsLocationBarcode only because of the column order in PopulateDG's
             ' SELECT; reordering that query breaks this lookup.
-            record = dgSecurity.Item(intIndex, 1)
+            strLocBarcode = dgSecurity.Item(intIndex, 1)
 
-            strSQL1 = "SELECT LocationID,LocationName,LocationBarcode,LocationDescription FROM SecurityLocations WHERE LocationBarcode='" & Replace(record, "'", "''") & "'"
-            dsLoc = SQLCEReturnDataSet(strSQL1, "LocSelect")
+            strSQL = "SELECT LocationID,LocationName,LocationBarcode,LocationDescription FROM SecurityLocations WHERE LocationBarcode='" & Replace(strLocBarcode, "'", "''") & "'"
+            dsLoc = SQLCEReturnDataSet(strSQL, "LocSelect")
 
             If dsLoc.Tables(0).Rows.Count = 0 Then
-                txtLocBarcode.Text = record
+                txtLocBarcode.Text = strLocBarcode
                 txtDescription.Text = "Location needs to be updated"
             Else
                 txtLocBarcode.Text = dsLoc.Tables(0).Rows(0).Item("LocationBarcode")
