@@ -13,11 +13,11 @@ Public Class frmJobViewDetails
       ds = SQLCEReturnDataSet(sSQL, "JobView")
       ' Only the first matching row is shown; if no job matches, Rows(0) throws and the catch
       ' shows the message instead. A null description or comment shows as empty text.
-      lblDate.Text = (ds.Tables("JobView").Rows(0).Item("DateTimeStamp"))
-      lblServiceNumber.Text = (ds.Tables("JobView").Rows(0).Item("ServiceNumber"))
-      txtLocation.Text = (ds.Tables("JobView").Rows(0).Item("JobLocationDescription")).ToString
-      txtProblem.Text = (ds.Tables("JobView").Rows(0).Item("ProblemCodeDescription")).ToString
-      txtComments.Text = (ds.Tables("JobView").Rows(0).Item("Comments")).ToString
+      lblDate.Text = ds.Tables("JobView").Rows(0).Item("DateTimeStamp")
+      lblServiceNumber.Text = ds.Tables("JobView").Rows(0).Item("ServiceNumber")
+      txtLocation.Text = ds.Tables("JobView").Rows(0).Item("JobLocationDescription").ToString
+      txtProblem.Text = ds.Tables("JobView").Rows(0).Item("ProblemCodeDescription").ToString
+      txtComments.Text = ds.Tables("JobView").Rows(0).Item("Comments").ToString
       ds.Dispose()
     Catch ex As Exception
       MessageBox.Show(ex.Message, "Errors", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
